@@ -1,0 +1,61 @@
+Partial Class frmFastISO
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents pbGraphique As System.Windows.Forms.PictureBox
+    Friend WithEvents btnSimuler As System.Windows.Forms.Button
+    Friend WithEvents btnSimulerPasAPas As System.Windows.Forms.Button
+    Friend WithEvents cbTraceCRO As System.Windows.Forms.CheckBox
+    Friend WithEvents cbTraceOutil As System.Windows.Forms.CheckBox
+    Friend WithEvents btnQuitter As System.Windows.Forms.Button
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents btnZoomPlus As System.Windows.Forms.Button
+    Friend WithEvents btnZoomMoins As System.Windows.Forms.Button
+    Friend WithEvents btnZoom100 As System.Windows.Forms.Button
+    Friend WithEvents tbZoom As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents btnPosZoomGauche As System.Windows.Forms.Button
+    Friend WithEvents btnPosZoomHaut As System.Windows.Forms.Button
+    Friend WithEvents btnPosZoomDroite As System.Windows.Forms.Button
+    Friend WithEvents btnPosZoomBas As System.Windows.Forms.Button
+    Friend WithEvents btnPosZoomCentre As System.Windows.Forms.Button
+    Friend WithEvents tmrTimer As System.Windows.Forms.Timer
+    Friend WithEvents dlgOuvrir As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents dlgEnregistrer As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents dlgImprimer As System.Windows.Forms.PrintDialog
+    Friend WithEvents dlgMiseEnPage As System.Windows.Forms.PageSetupDialog
+    Friend WithEvents mcEdition As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents hpAide As System.Windows.Forms.HelpProvider
+    Friend WithEvents mcEditionCouper As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mcEditionCopier As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mcEditionColler As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripStatusLabel4 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel5 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel2 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel3 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents btnCorrecteursOutils As System.Windows.Forms.Button
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents btnVérifier As System.Windows.Forms.Button
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents rbXY As System.Windows.Forms.RadioButton
+    Friend WithEvents rbYZ As System.Windows.Forms.RadioButton
+    Friend WithEvents rbXZ As System.Windows.Forms.RadioButton
+    Friend WithEvents btnDefinirBrut As System.Windows.Forms.Button
+    Friend WithEvents mnuDefinirLeBrut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cbAfficherLeBrut As System.Windows.Forms.CheckBox
+    Friend WithEvents mnuOutilsIGES As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents wbAide As System.Windows.Forms.WebBrowser
+    Friend WithEvents btnQuitterAide As System.Windows.Forms.Button
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tslAide As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents tbProgrammeISO As System.Windows.Forms.TextBox
+    Friend WithEvents mnuAideEnLigne As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MiseEnFormeDuCodeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuOutilsRenumeroterBlocs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSupprimerNumerosBlocs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+
+End Class
