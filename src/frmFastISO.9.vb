@@ -29,17 +29,6 @@ Partial Public Class frmFastISO
         DateSysteme
         HeureSysteme
     End Enum
-    'enumeration des etats du document en cours
-    Private Enum enumEtatDoc
-        ''' <summary>
-        ''' States pair new or existing with unmodified or modified. NouveauModif and ExistantModif
-        ''' are the modified forms of Nouveau and Existant.
-        ''' </summary>
-        Nouveau
-        NouveauModif
-        Existant
-        ExistantModif
-    End Enum
 #End Region
 
 #End Region

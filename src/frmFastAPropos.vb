@@ -1,0 +1,4 @@
+Public Class frmFastAPropos
+    Inherits System.Windows.Forms.Form
+
+End Class

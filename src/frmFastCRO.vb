@@ -1,0 +1,4 @@
+Public Class frmFastCRO
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,4 @@
+Public Class frmFastOptions
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,4 @@
+Public Class frmFastVerif
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,4 @@
+Public Class frmTailleISO
+    Inherits System.Windows.Forms.Form
+
+End Class
