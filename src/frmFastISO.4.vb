@@ -413,7 +413,7 @@ Partial Public Class frmFastISO
     ''' Dispatches on the identity of the clicked item. Context-menu items (mc...) run the same
     ''' actions as their main-menu counterparts.
     ''' </summary>
-    Private Sub MenuFichier(ByVal sender As Object, ByVal e As System.EventArgs) Handles mcEditionCouper.Click, mcEditionCopier.Click, mcEditionColler.Click, mnuOutilsIGES.Click, mnuAideEnLigne.Click, mnuOutilsRenumeroterBlocs.Click, mnuSupprimerNumerosBlocs.Click, mnuOutilsNumeroterPoints.Click, mnuOutilsRenumeroterPoints.Click, mnuOutilsAlignerCommentaires.Click, mnuAjouterPointVirgule.Click, mnuSupprimerPointVirgule.Click, mnuConvertir_mm_micron.Click, mnuConvertir_micron_mm.Click, mnuAjouter_Point_Coordonnees_Mm.Click, mnuOutilsNettoyerCodeISO.Click
+    Private Sub MenuFichier(ByVal sender As Object, ByVal e As System.EventArgs) Handles mcEditionCouper.Click, mcEditionCopier.Click, mcEditionColler.Click, mnuOutilsIGES.Click, mnuAideEnLigne.Click, mnuOutilsRenumeroterBlocs.Click, mnuSupprimerNumerosBlocs.Click, mnuOutilsNumeroterPoints.Click, mnuOutilsRenumeroterPoints.Click, mnuOutilsAlignerCommentaires.Click, mnuAjouterPointVirgule.Click, mnuSupprimerPointVirgule.Click, mnuConvertir_mm_micron.Click, mnuConvertir_micron_mm.Click, mnuAjouter_Point_Coordonnees_Mm.Click, mnuOutilsNettoyerCodeISO.Click, mnuFichierChangerMachine.Click, mnuFichierNouveau.Click, mnuFichierOuvrir.Click, mnuFichierEnregistrer.Click, mnuFichierEnregistrerSous.Click, mnuFichierImprimer.Click, mnuFichierQuitter.Click, mnuEditionCouper.Click, mnuEditionCopier.Click, mnuEditionColler.Click, mnuEditionChercher.Click, mnuOutilsCorrecteurs.Click, mnuDefinirLeBrut.Click, mnuOutilsVerifierProgramme.Click, mnuOutilsGravISO.Click, mnuOutilsTailleISO.Click, mnuOutilsOptions.Click, mnuAideInterne.Click, mnuAideAPropos.Click
 
         If sender Is mnuFichierChangerMachine Then
             ChoisirMachine()
@@ -484,31 +484,31 @@ Partial Public Class frmFastISO
 
     End Sub
 
-    Private Sub tsbNouveau_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsbNouveau_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbNouveau.Click
         FichierNouveau()
     End Sub
 
-    Private Sub tsbOuvrir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsbOuvrir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbOuvrir.Click
         FichierOuvrir()
     End Sub
 
-    Private Sub tsbEnregistrer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsbEnregistrer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbEnregistrer.Click
         FichierEnregistrer()
     End Sub
 
-    Private Sub tsbImprimer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsbImprimer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbImprimer.Click
         FichierImprimer()
     End Sub
 
-    Private Sub tsbCouper_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsbCouper_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbCouper.Click
         TexteCouper()
     End Sub
 
-    Private Sub tsbCopier_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsbCopier_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbCopier.Click
         TexteCopier()
     End Sub
 
-    Private Sub tsbColler_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsbColler_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbColler.Click
         TexteColler()
     End Sub
 
@@ -516,7 +516,7 @@ Partial Public Class frmFastISO
     ''' Returns the command lists to level 1 and hides the navigation buttons, which have no use at
     ''' that level.
     ''' </summary>
-    Private Sub btnAnnuler_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnAnnuler_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAnnuler.Click
 
         iNiveauCommandes = 1
         lblTitreListe.Text = "Choix d'une commande"
@@ -541,7 +541,7 @@ Partial Public Class frmFastISO
     ''' <summary>
     ''' Goes up one command level. At level 1 nothing happens.
     ''' </summary>
-    Private Sub btnRemonter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnRemonter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemonter.Click
 
         If iNiveauCommandes = 2 Then
 

@@ -47,7 +47,7 @@ Partial Public Class frmFastISO
     ''' A command with children swaps this list for the next one at the same place, with the command
     ''' as the title. A command without children loads and inserts its block.
     ''' </summary>
-    Private Sub lbListeCommandes1_SelectedIndexChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub lbListeCommandes1_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles lbListeCommandes1.SelectedIndexChanged
 
         Dim sCommandeSelectionnee As String
         Dim nbCommandesFils As Integer
@@ -89,7 +89,7 @@ Partial Public Class frmFastISO
 
     End Sub
 
-    Private Sub lbListeCommandes2_SelectedIndexChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub lbListeCommandes2_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles lbListeCommandes2.SelectedIndexChanged
 
         Dim sCommandeSelectionnee As String
         Dim nbCommandesFils As Integer
@@ -129,7 +129,7 @@ Partial Public Class frmFastISO
 
     End Sub
 
-    Private Sub lbListeCommandes3_SelectedIndexChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub lbListeCommandes3_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles lbListeCommandes3.SelectedIndexChanged
 
         Dim sCommandeSelectionnee As String
         Dim nbCommandesFils As Integer
@@ -170,7 +170,7 @@ Partial Public Class frmFastISO
 
     End Sub
 
-    Private Sub lbListeCommandes4_SelectedIndexChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub lbListeCommandes4_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles lbListeCommandes4.SelectedIndexChanged
 
         Dim sCommandeSelectionnee As String
 

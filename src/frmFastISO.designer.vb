@@ -1029,6 +1029,7 @@ Partial Class frmFastISO
         Me.tbProgrammeISO.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.tbProgrammeISO.Font = New System.Drawing.Font("Consolas", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.tbProgrammeISO.Location = New System.Drawing.Point(237, 52)
+        Me.tbProgrammeISO.ContextMenuStrip = Me.mcEdition
         Me.tbProgrammeISO.Multiline = True
         Me.tbProgrammeISO.Name = "tbProgrammeISO"
         Me.tbProgrammeISO.ScrollBars = System.Windows.Forms.ScrollBars.Vertical

@@ -4,7 +4,7 @@
 ''' </summary>
 Public Module Fenetre
 
-    Public ReadOnly Dossier As String = Path.Combine(Path.GetTempPath(), "fastiso-tests")
+    Public ReadOnly Dossier As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "essais")
     Private pret As Boolean
 
     Private Sub Preparer()
