@@ -164,14 +164,16 @@ Partial Public Class frmFastISO
                     Loop Until iPos2 > Len(sProgOri) Or iRes = 0
 
                     ' This handles a number that runs to the end of the text, where the loop above
-                    ' stops on length without reaching a non-number character.
-                    If iPos2 > Len(sProgOri) And sCar <> sLF Then
+                    ' stops on length without reaching a non-number character. iPos2 then moves one
+                    ' more so that the last digit is not copied again.
+                    If iPos2 > Len(sProgOri) And iRes <> 0 Then
                         'On est peut-être à la fin du programme ISO 
                         'On traite ce cas pour que le dernier nombre soit également mis à jour
                         sNombreTemp = Mid(sProgOri, iPos1 + 1)
                         sNombreTemp = Replace(sNombreTemp, ".", ",")
                         sNombre = 1000 * Convert.ToSingle(sNombreTemp)
                         sProgNettoye &= sNombre
+                        iPos2 += 1
 
                     End If
 
@@ -248,13 +250,14 @@ Partial Public Class frmFastISO
                         iPos2 += 1
                     Loop Until iPos2 > Len(sProgOri) Or iRes = 0
 
-                    If iPos2 > Len(sProgOri) And sCar <> sLF Then
+                    If iPos2 > Len(sProgOri) And iRes <> 0 Then
                         'On est peut-être à la fin du programme ISO 
                         'On traite ce cas pour que le dernier nombre soit également mis à jour
                         sNombreTemp = Mid(sProgOri, iPos1 + 1)
                         sNombreTemp = Replace(sNombreTemp, ".", ",")
                         sNombre = Convert.ToSingle(sNombreTemp) / 1000
                         sProgNettoye += Replace(sNombre, ",", ".")
+                        iPos2 += 1
                     End If
 
                     ' Works as in Convertir_mm_micron: iPos1 moves to the last digit so the ending
@@ -326,8 +329,9 @@ Partial Public Class frmFastISO
                             ' one of the number characters.
                             If InStr(".", sCar) <> 0 Then blnPresencePoint = True
 
-                            If iRes = 0 Then
-
+                            ' A number that runs to the end of the text ends there too.
+                            If iRes = 0 Or iPos2 = Len(sProgOri) Then
+                                If iRes <> 0 Then iPos2 += 1
                                 sNombre = Mid(sProgOri, iPos1 + 1, iPos2 - iPos1 - 1)
                                 If blnPresencePoint = False And sNombre <> "0" Then
                                     sNombre += "."

@@ -198,6 +198,7 @@ Partial Public Class frmFastISO
     Private Function NumPoints(ByRef Prgm As String, iNumPointDepart As Integer) As Integer
         ' Numérote les points X, Y (et Z si demandé) du programme ISO
         NettoyerCodeISO()
+        Prgm = tbProgrammeISO.Text ' le programme tel que le nettoyage l'a laissé
         Dim ligne As Integer
         Dim pos As Integer
         Dim fin As Integer
@@ -370,6 +371,7 @@ Partial Public Class frmFastISO
     Private Function RenumPoints(ByRef Prgm As String, iNumPointDepart As Integer) As Integer
         ' Renumérote les points déjà numérotés du programme ISO
         NettoyerCodeISO()
+        Prgm = tbProgrammeISO.Text ' le programme tel que le nettoyage l'a laissé
         Dim ligne As Integer
         Dim pos As Integer
         ' Trouve le nombre de lignes du programme
