@@ -543,12 +543,12 @@ Partial Public Class frmFastISO
                 ' dashes.
                 If sNomVariable = "NomFichier" Then
                     If m_NomFichier <> "" Then
-                        sValeurDuneVariableSysteme = Mid(m_NomFichier, InStrRev(m_NomFichier, "\") + 1)
+                        sValeurDuneVariableSysteme = Path.GetFileName(m_NomFichier)
                     Else
                         MessageBox.Show("Vous devez enregistrer votre fichier pour pouvoir afficher son nom dans le programme...", "Enregistrement demandé", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         FichierEnregistrerSous()
                         If m_NomFichier <> "" Then
-                            sValeurDuneVariableSysteme = Mid(m_NomFichier, InStrRev(m_NomFichier, "\") + 1)
+                            sValeurDuneVariableSysteme = Path.GetFileName(m_NomFichier)
                         Else
                             sValeurDuneVariableSysteme = ""
                             bErreurDeNomDeVariable = True
