@@ -227,10 +227,6 @@ Partial Public Class frmFastISO
             If bContinuer Then  'Si un @ ou un # ou un $ existe
                 If sTypeReponse = "@" Then  'si c'est une aide
                     sTexteISO = AfficheAide(sTexteISO)
-                Else  'si ce n'est pas une aide, on remet a zéro l'aide
-                    ' Help text from an @ pair stays in sAide only until the next # or $ marker is
-                    ' handled.
-                    sAide = ""
                 End If
                 If sTypeReponse = "#" Then  'si c'est une saisie
                     sTexteISO = DemandeValeur(sTexteISO)
@@ -238,6 +234,9 @@ Partial Public Class frmFastISO
                 If sTypeReponse = "$" Then  'si c'est une substitution de variable
                     sTexteISO = SubstitueVariable(sTexteISO)
                 End If
+                ' Help text from an @ pair is shown with the next question, and stays in sAide until
+                ' that # or $ marker is handled.
+                If sTypeReponse <> "@" Then sAide = "" 'si ce n'est pas une aide, on remet a zéro l'aide
             End If
         Loop While bContinuer
 

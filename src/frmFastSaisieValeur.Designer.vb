@@ -22,6 +22,7 @@ Partial Class frmFastSaisieValeur
         Me.lblSaisie = New System.Windows.Forms.Label()
         Me.tbSaisie = New System.Windows.Forms.TextBox()
         Me.btnOk = New System.Windows.Forms.Button()
+        Me.lblAide = New System.Windows.Forms.Label()
         Me.SuspendLayout()
         '
         'lblSaisie
@@ -46,13 +47,21 @@ Partial Class frmFastSaisieValeur
         Me.btnOk.TabIndex = 1
         Me.btnOk.Text = "OK"
         '
+        'lblAide
+        '
+        Me.lblAide.ForeColor = System.Drawing.Color.DarkBlue
+        Me.lblAide.Location = New System.Drawing.Point(12, 165)
+        Me.lblAide.Name = "lblAide"
+        Me.lblAide.Size = New System.Drawing.Size(300, 40)
+        '
         'frmFastSaisieValeur
         '
         Me.AcceptButton = Me.btnOk
-        Me.ClientSize = New System.Drawing.Size(324, 170)
+        Me.ClientSize = New System.Drawing.Size(324, 215)
         Me.Controls.Add(Me.lblSaisie)
         Me.Controls.Add(Me.tbSaisie)
         Me.Controls.Add(Me.btnOk)
+        Me.Controls.Add(Me.lblAide)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.Name = "frmFastSaisieValeur"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
@@ -64,4 +73,5 @@ Partial Class frmFastSaisieValeur
     Friend WithEvents lblSaisie As System.Windows.Forms.Label
     Friend WithEvents tbSaisie As System.Windows.Forms.TextBox
     Friend WithEvents btnOk As System.Windows.Forms.Button
+    Friend WithEvents lblAide As System.Windows.Forms.Label
 End Class

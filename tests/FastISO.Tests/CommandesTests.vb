@@ -1,11 +1,13 @@
 Public Class CommandesTests
 
     Private ReadOnly Questions As New List(Of String)
+    Private ReadOnly Aides As New List(Of String)
 
     ''' <summary>Answers the value dialog with this text, keeping its question in Questions.</summary>
     Private Function Saisir(valeur As String) As Action(Of Form)
         Return Sub(f)
                    Questions.Add(Ctl(Of Label)(f, "lblSaisie").Text)
+                   Aides.Add(Ctl(Of Label)(f, "lblAide").Text)
                    Ctl(Of TextBox)(f, "tbSaisie").Text = valeur
                    Ctl(Of Button)(f, "btnOk").PerformClick()
                End Sub
@@ -104,6 +106,7 @@ Public Class CommandesTests
                 Assert.Equal({"Valeur incorrecte."}, Messages)
                 Assert.Equal("150", relu)
                 Assert.Equal("Plan de dégagement (mm)" & vbCrLf & "( 0 <= valeur <= 100 )", Questions(0))
+                Assert.Equal({"Hauteur de l'outil au-dessus de la pièce pour les déplacements rapides"}, Aides.Distinct())
                 ' $>A$ kept the answer for $A$; the repeated G0 is left out
                 Choisir(fen.lbListeCommandes1, "Dégagement")
                 Assert.Equal("%" & vbCrLf & "N10 G90" & vbCrLf & "N40 S1000 M3" & vbCrLf & "N50 G0 Z25" & vbCrLf & "N60    Z25", fen.tbProgrammeISO.Text)
