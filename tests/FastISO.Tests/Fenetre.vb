@@ -26,6 +26,7 @@ Public Module Fenetre
         Preparer()
         sNomMachine = machine
         sFichierMachine = ""
+        blnTraceGraphique = False ' no simulation drawn yet in this new window
         Repondre(DialogResult.OK, CType(Sub(f) Ctl(Of Button)(f, "btnOk").PerformClick(), Action(Of Form)), DialogResult.OK)
         Dim fen As New frmFastISO
         fen.Show()
