@@ -84,7 +84,7 @@ Public Class frmFastBrut
         sngDiametre = Val(tbDiametre.Text)
         sngHauteur = Val(tbHauteur.Text)
 
-        Me.Hide()
+        Me.DialogResult = DialogResult.OK
 
     End Sub
 
