@@ -1130,15 +1130,16 @@ Partial Public Class frmFastISO
                     If sngParamBloc(i, iColXISO) <> -1 Then 'si déplacement
                         ' Blocks that come before the first one programming X (likewise Y, Z)
                         ' were given 0 or a carried value at parse time. They are redrawn from
-                        ' the running start point instead, so the path does not jump to 0.
+                        ' the start point instead, so the path does not jump to 0. Columns 2, 3
+                        ' and 4 are X, Y and Z whatever the simulation plane.
                         If iNumBlocI_X_Arrivee > i Then
-                            sngParamBloc(i, iColX) = sngXDebutBloc
+                            sngParamBloc(i, 2) = sngXDepartSimulation
                         End If
                         If iNumBlocJ_Y_Arrivee > i Then
-                            sngParamBloc(i, iColY) = sngYDebutBloc
+                            sngParamBloc(i, 3) = sngYDepartSimulation
                         End If
                         If iNumBlocK_Z_Arrivee > i Then
-                            sngParamBloc(i, iColZ) = sngZDebutBloc
+                            sngParamBloc(i, 4) = sngZDepartSimulation
                         End If
 
                         'Type de déplacement du bloc courant (I) et du bloc suivant (J)

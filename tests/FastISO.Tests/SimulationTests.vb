@@ -193,7 +193,7 @@ Public Class SimulationTests
     Public Sub PlanesAndTraces_ShowTheChosenAxesAndOutlines()
         Essai(Sub(fen)
                   sngOutils(1, 1) = 2
-                  Dim prog = {"G0 X0 Y0 Z5", "G1 D1 X10 Y20 Z-10"}
+                  Dim prog = {"G0 Z5", "G1 D1 X10 Y20 Z-10"}
                   Dim bmp = Simuler(fen, False, prog)
                   Assert.True(Trace(fen, bmp, 5, 10, Color.Blue))
                   ' Tool outline (radius 2) round the end point
