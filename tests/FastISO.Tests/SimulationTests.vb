@@ -102,13 +102,17 @@ Public Class SimulationTests
     Public Sub SimulateAnimated_MovesTheToolAlongThePath()
         Essai(Sub(fen)
                   sngOutils(1, 1) = 2
-                  Dim bmp = Simuler(fen, False, {"G0 X0 Y-5", "G1 G41 D1 X0 Y0", "G1 X10 Y0", "G1 G40 X10 Y-5"})
+                  Dim prog = {"G0 X0 Y-5", "G1 G41 D1 X0 Y0", "G1 X10 Y0", "G3 X20 Y10 I0 J10", "G1 X20 Y15", "G1 G40 X25 Y20"}
+                  Dim bmp = Simuler(fen, False, prog)
                   Assert.Equal(0, Compte(bmp, Color.Orange))
-                  bmp = Simuler(fen, True, {"G0 X0 Y-5", "G1 G41 D1 X0 Y0", "G1 X10 Y0", "G1 G40 X10 Y-5"})
-                  ' The tool (radius 2) swept along the offset path y = 2
+                  bmp = Simuler(fen, True, prog)
+                  ' The tool (radius 2) swept along the offset path: y = 2, then the arc of radius 8
+                  ' round (10 ; 10)
                   Assert.True(Trace(fen, bmp, 5, 3.5, Color.Orange))
                   Assert.True(Trace(fen, bmp, 5, 0.5, Color.Orange))
                   Assert.False(Trace(fen, bmp, 5, 5, Color.Orange))
+                  Assert.True(Trace(fen, bmp, 14.95, 5.05, Color.Orange))
+                  Assert.False(Trace(fen, bmp, 12.83, 7.17, Color.Orange))
               End Sub)
     End Sub
 
