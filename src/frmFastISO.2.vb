@@ -644,9 +644,11 @@ Partial Public Class frmFastISO
             rectLimite.Location = pntPoint
             rectLimite.Width = e.MarginBounds.Width
             rectLimite.Height = sngHauteurLigne
-            e.Graphics.DrawString(sSource, objFonte, Brushes.Black, rectLimite)
+            ' Sous Mono, la découpe à une boîte haute d'une ligne efface tout le texte à l'impression :
+            ' NoClip l'évite, LineLimit garde une seule ligne par boîte.
+            e.Graphics.DrawString(sSource, objFonte, Brushes.Black, rectLimite, New StringFormat(StringFormatFlags.NoClip Or StringFormatFlags.LineLimit))
             iNumeroLigne += 1
-            If iNumeroLigne > iNombreLignesParPage Then Exit Do
+            If iNumeroLigne >= iNombreLignesParPage Then Exit Do
         Loop
 
         ' m_srDoc keeps its position between PrintPage calls, so each page carries on where the
@@ -706,7 +708,7 @@ Partial Public Class frmFastISO
         If obj.GetDataPresent(DataFormats.Text, True) Then
             If tbProgrammeISO.SelectionLength > 0 Then
                 If MessageBox.Show("Remplacer la sélection ?", "Coller", MessageBoxButtons.YesNo) = DialogResult.No Then
-                    tbProgrammeISO.SelectionStart += tbProgrammeISO.SelectionLength
+                    tbProgrammeISO.Select(tbProgrammeISO.SelectionStart + tbProgrammeISO.SelectionLength, 0)
                 End If
             End If
             tbProgrammeISO.Paste()

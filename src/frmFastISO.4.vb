@@ -476,7 +476,12 @@ Partial Public Class frmFastISO
         ElseIf sender Is mnuAideInterne Then
             Aide()
         ElseIf sender Is mnuAideEnLigne Then
-            System.Diagnostics.Process.Start("http://www.ecole.example/fastiso/aide/fastiso.htm")
+            ' Sous Mono (Linux), Process.Start d'une adresse ne lance aucun navigateur : xdg-open la transmet.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                System.Diagnostics.Process.Start("xdg-open", "http://www.ecole.example/fastiso/aide/fastiso.htm")
+            Else
+                System.Diagnostics.Process.Start("http://www.ecole.example/fastiso/aide/fastiso.htm")
+            End If
         ElseIf sender Is mnuAideAPropos Then
             APropos()
 
