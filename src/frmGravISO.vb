@@ -1386,6 +1386,7 @@ Public Class frmGravISO
                         sMessageErreur &= sLigneGravure
                         sMessageErreur &= sCRLF
                         sMessageErreur &= "------------------------------------------------------------------------"
+                        sMessageErreur &= sCRLF
                         sMessageErreur &= "12345678901234567890123456789012345678901234567890"
                         sMessageErreur &= sCRLF
                         sMessageErreur &= "         1         2         3         4         5"
