@@ -8,7 +8,7 @@ if [ ! -f "$out/FastISO.exe" ] || [ -n "$(find "$here/src" -newer "$out/FastISO.
   dotnet build "$here/src/FastISO.vbproj" -c Release -nologo -v q >&2
 fi
 export MONO_REGISTRY_PATH="${MONO_REGISTRY_PATH:-$HOME/.mono/registry}"
-docs=$(xdg-user-dir DOCUMENTS 2>/dev/null || echo "$HOME/Documents")
+docs="$HOME/Documents"
 mkdir -p "$docs/FastISO" "$MONO_REGISTRY_PATH/LocalMachine/software/sollenex/fastiso"
 cat > "$MONO_REGISTRY_PATH/LocalMachine/software/sollenex/fastiso/values.xml" <<XML
 <values>
