@@ -381,7 +381,7 @@ Partial Public Class frmFastISO
 
     sRepAide = sRepertoireInstallation & "/Aide/"
     sRepAide = Replace(sRepAide, "\", "/")
-    sRepAide = "file:///" & Replace(sRepAide, "//", "/")
+    sRepAide = "file:///" & Replace(sRepAide, "//", "/").TrimStart("/"c) ' un chemin absolu Unix commence déjà par /
 
     wbAide.Location = New System.Drawing.Point(0, 0)
     wbAide.Width = 1100
