@@ -39,7 +39,6 @@ Public Class IgesTests
         Dim r = blnProfilIgesR, abs = blnIJabsolu
         Try
             Sur(Sub()
-                    blnTraceGraphique = False
                     Dim fen = Demarrer()
                     fen.tbProgrammeISO.Text = "%" & vbCrLf
                     Dim vu As New List(Of String)

@@ -36,7 +36,7 @@ Public Class OptionsTests
 
     <Fact>
     Public Sub Options_SetRenumberingStepAndSimulationStart_AnnulerLeavesThem()
-        Dim pas = iPasRenumerotation, x = sngXDepartSimulation, y = sngYDepartSimulation, z = sngZDepartSimulation, simule = blnTraceGraphique
+        Dim pas = iPasRenumerotation, x = sngXDepartSimulation, y = sngYDepartSimulation, z = sngZDepartSimulation
         Sur(Sub()
                 Dim fen = Demarrer()
                 Try
@@ -62,7 +62,6 @@ Public Class OptionsTests
                     Assert.True(Trace(fen, bmp, 20, 40, Color.Blue))
                 Finally
                     iPasRenumerotation = pas : sngXDepartSimulation = x : sngYDepartSimulation = y : sngZDepartSimulation = z
-                    blnTraceGraphique = simule ' a later window's tbZoom.Text would otherwise redraw before g exists
                 End Try
             End Sub)
     End Sub
@@ -107,7 +106,7 @@ Public Class OptionsTests
 
     <Fact>
     Public Sub Correcteurs_D1RadiusMovesTheG41Path_AnnulerLeavesIt()
-        Dim r = sngOutils(1, 1), x = sngXDepartSimulation, y = sngYDepartSimulation, simule = blnTraceGraphique
+        Dim r = sngOutils(1, 1), x = sngXDepartSimulation, y = sngYDepartSimulation
         Dim affiche As New List(Of String)
         Dim saisir = Function(bouton As String, rayon As String) CType(Sub(f)
                                                                             Dim dgv = Ctl(Of DataGridView)(f, "dgvCorrecteurs")
@@ -139,7 +138,7 @@ Public Class OptionsTests
                     Assert.Equal({"D1=0", "D1=5", "D1=10"}, affiche)
                     Assert.DoesNotContain(Messages, Function(m) m.StartsWith("ERREUR"))
                 Finally
-                    sngOutils(1, 1) = r : sngXDepartSimulation = x : sngYDepartSimulation = y : blnTraceGraphique = simule
+                    sngOutils(1, 1) = r : sngXDepartSimulation = x : sngYDepartSimulation = y
                 End Try
             End Sub)
     End Sub

@@ -9,12 +9,11 @@ Public Class SimulationTests
         Dim rayon = sngOutils(1, 1)
         Try
             Sur(Sub()
-                    blnTraceGraphique = False ' else the new window's tbZoom text redraws into no g
                     Dim fen = Demarrer()
                     corps(fen)
                 End Sub)
         Finally
-            blnTraceGraphique = False : iZoom = 100 : sPlanSimulation = "XY"
+            iZoom = 100 : sPlanSimulation = "XY"
             iPositionZoomHorizontal = 0 : iPositionZoomVertical = 0
             sngOutils(1, 1) = rayon
         End Try
