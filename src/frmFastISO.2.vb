@@ -792,7 +792,7 @@ Partial Public Class frmFastISO
             'on lance ALIGN_COMM avec la largeur d'écran par défaut. Il est définite dans la fonction ChargeOptions.
             LargeurEcran = iLargeurEcranISO
             Dim txt_Align_Comm As String
-            txt_Align_Comm = tbProgrammeISO.Text
+            txt_Align_Comm = Replace(Replace(tbProgrammeISO.Text, sCRLF, sLF), sLF, sCRLF)
 
             Incr_ctrl_utilisateur = AlignComm(txt_Align_Comm, LargeurEcran)
             ' Same rule as for renumbering: only a return of 0 from AlignComm replaces the text.

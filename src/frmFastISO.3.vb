@@ -114,9 +114,9 @@ Partial Public Class frmFastISO
 
     ''' <summary>
     ''' The number after each uppercase X, Y, Z, I, J, K or R is multiplied by 1000, so "X1.5 Y2;"
-    ''' becomes "X1500 Y2000;". Parentheses are not tracked, so uppercase letters inside comments
-    ''' are parsed as well. Any such letter with no number after it gives an empty string, which
-    ''' Convert.ToSingle rejects with a FormatException.
+    ''' becomes "X1500 Y2000;". Text inside parentheses is copied as it is. Any such letter with
+    ''' no number after it gives an empty string, which Convert.ToSingle rejects with a
+    ''' FormatException.
     ''' </summary>
     Private Sub Convertir_mm_micron()
         If MessageBox.Show("Cette fonction va convertir toutes les coordonnées en micron, c'est à dire multiplier systématiquement toutes les valeurs par 1000." & sCRLF &
@@ -134,12 +134,15 @@ Partial Public Class frmFastISO
             Dim sNombre As Single
 
             Dim iDebutNombre As Integer = 1
+            Dim blnInCommentaire As Boolean = False
 
 
             Do
                 sCar = Mid(sProgOri, iPos1, 1)
+                If sCar = "(" Then blnInCommentaire = True
+                If sCar = ")" Then blnInCommentaire = False
                 iRes = InStr("XYZIJKR", sCar)
-                If iRes <> 0 Then
+                If iRes <> 0 And Not blnInCommentaire Then
 
                     sProgNettoye += sCar
                     iPos2 = iPos1 + 1
@@ -223,12 +226,15 @@ Partial Public Class frmFastISO
             Dim sNombre As Single
 
             Dim iDebutNombre As Integer = 1
+            Dim blnInCommentaire As Boolean = False
 
 
             Do
                 sCar = Mid(sProgOri, iPos1, 1)
+                If sCar = "(" Then blnInCommentaire = True
+                If sCar = ")" Then blnInCommentaire = False
                 iRes = InStr("XYZIJKR", sCar)
-                If iRes <> 0 Then
+                If iRes <> 0 And Not blnInCommentaire Then
 
                     sProgNettoye += sCar
                     iPos2 = iPos1 + 1

@@ -149,7 +149,7 @@ Partial Public Class frmFastISO
         'stocke dans une table sngParamBloc
         'On stocke ligne par ligne le programme ISO dans sBlocs
         '***********************************************************************
-        sProgISO = tbProgrammeISO.Text
+        sProgISO = Replace(Replace(tbProgrammeISO.Text, sCRLF, sLF), sLF, sCRLF)
         ' There is one block per line feed, plus one when the text does not end with a line
         ' feed. "G0 X0", a line feed and "G1 X10" give two blocks; adding a final line feed
         ' still gives two.
@@ -1054,10 +1054,10 @@ Partial Public Class frmFastISO
 
                 'Initialisation des paramètres modaux
                 '************************************
-                sngXDebutBloc = sngXDepartSimulation
+                sngXDebutBloc = sngParamBloc(0, iColX)
                 ' Drawing starts from the simulation start point with compensation off, no
                 ' corrector and a zero tool radius.
-                sngYDebutBloc = sngYDepartSimulation
+                sngYDebutBloc = sngParamBloc(0, iColY)
                 sngZDebutBloc = sngZDepartSimulation
                 bG40 = True
                 bG41 = False

@@ -69,6 +69,12 @@ Public Class MiseEnFormeTests
     End Sub
 
     <Fact>
+    Public Sub AlignComments_LfLineEnds_KeepEveryCharacter()
+        Verifier(Function(f) f.mnuOutilsAlignerCommentaires, "G0 X10 (approche)" & vbLf & "G2 X5 Y5 I0 J0",
+                 L("G0 X10" & Space(4) & "(approche)", "G2 X5 Y5 I0 J0"), Y)
+    End Sub
+
+    <Fact>
     Public Sub AddSemicolons_EndsEachLine()
         Verifier(Function(f) f.mnuAjouterPointVirgule, L("%", "G0 X0", "G1 X5;", "M30"), L("%", "G0 X0;", "G1 X5;", "M30;"), Y, Y)
     End Sub
@@ -159,11 +165,13 @@ Public Class MiseEnFormeTests
     End Sub
 
     <Fact>
-    Public Sub Conversions_NumbersAtTheEndOfTheProgram()
+    Public Sub Conversions_KeepCommentsAndReachTheEndOfTheProgram()
         Sur(Sub()
                 Dim fen = Demarrer()
-                Assert.Equal("G1 X1000 Z-500", Outil(fen, fen.mnuConvertir_mm_micron, "G1 X1 Z-0.5", Y))
-                Assert.Equal("G1 X1 Z-0.5", Outil(fen, fen.mnuConvertir_micron_mm, "G1 X1000 Z-500", Y))
+                Dim mm = L("N10 G0 X10 Y20 (APPROCHE)", "N20 G1 X30 (FIN) Z-0.5")
+                Dim microns = L("N10 G0 X10000 Y20000 (APPROCHE)", "N20 G1 X30000 (FIN) Z-500")
+                Assert.Equal(microns, Outil(fen, fen.mnuConvertir_mm_micron, mm, Y))
+                Assert.Equal(mm, Outil(fen, fen.mnuConvertir_micron_mm, microns, Y))
                 Assert.Equal("G1 Z-0. Y0 X1.", Outil(fen, fen.mnuAjouter_Point_Coordonnees_Mm, "G1 Z-0 Y0 X1", Y))
             End Sub)
     End Sub

@@ -72,6 +72,15 @@ Public Class SimulationTests
     End Sub
 
     <Fact>
+    Public Sub Simulate_LfLineEnds_ReadsEachLineWhole()
+        Essai(Sub(fen)
+                  Dim bmp = Simuler(fen, False, {String.Join(vbLf, {"N10 G0 X0 Y0", "N20 G1 X30 Y20", "N30 G1 X30 Y0"})})
+                  Assert.True(Trace(fen, bmp, 15, 10, Color.Blue))
+                  Assert.True(Trace(fen, bmp, 30, 10, Color.Blue))
+              End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Simulate_ReportsArcErrorsNamingTheBlock()
         Essai(Sub(fen)
                   Dim bmp = Simuler(fen, False, {"G0 X0 Y0", "G2 X20 Y0 R5", "G1 X30 Y0"}, DialogResult.OK)
@@ -190,6 +199,23 @@ Public Class SimulationTests
                   Assert.Equal(xo, fen.sngXO, 3)
                   Assert.Equal(yo, fen.sngYO, 3)
               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Planes_FirstMoveStartsFromThePlanesStartPoint()
+        Try
+            Essai(Sub(fen)
+                      sngXDepartSimulation = 10 : sngYDepartSimulation = 40 : sngZDepartSimulation = 5
+                      Dim prog = {"N10 G1 X30 Z-2", "N20 G1 X40 Y50", "N30 G1 Z0"}
+                      Assert.True(Trace(fen, Simuler(fen, False, prog), 20, 40, Color.Blue))
+                      fen.rbXZ.Checked = True
+                      Assert.True(Trace(fen, Simuler(fen, False, prog), 20, 1.5, Color.Blue))
+                      fen.rbYZ.Checked = True
+                      Assert.True(Trace(fen, Simuler(fen, False, prog), 40, 1.5, Color.Blue))
+                  End Sub)
+        Finally
+            sngXDepartSimulation = 0 : sngYDepartSimulation = 0 : sngZDepartSimulation = 0
+        End Try
     End Sub
 
     <Fact>
