@@ -115,8 +115,8 @@ Partial Public Class frmFastISO
     ''' <summary>
     ''' The number after each uppercase X, Y, Z, I, J, K or R is multiplied by 1000, so "X1.5 Y2;"
     ''' becomes "X1500 Y2000;". Text inside parentheses is copied as it is. Any such letter with
-    ''' no number after it gives an empty string, which Convert.ToSingle rejects with a
-    ''' FormatException.
+    ''' no number after it gets a 0, because Replace turns the empty string into Nothing, which
+    ''' Convert.ToSingle reads as 0.
     ''' </summary>
     Private Sub Convertir_mm_micron()
         If MessageBox.Show("Cette fonction va convertir toutes les coordonnées en micron, c'est à dire multiplier systématiquement toutes les valeurs par 1000." & sCRLF &
