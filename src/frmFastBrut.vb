@@ -28,18 +28,19 @@ Public Class frmFastBrut
             rbOrigineCoin.Checked = False
         End If
 
-        tbOrigineXPrismatique.Text = sngOrigineXPrismatique
-        tbOrigineYPrismatique.Text = sngOrigineYPrismatique
-        tbOrigineZPrismatique.Text = sngOrigineZPrismatique
-        tbDimensionX.Text = sngDimensionX
-        tbDimensionY.Text = sngDimensionY
-        tbDimensionZ.Text = sngDimensionZ
+        ' Formatte écrit le point décimal que Val relit
+        tbOrigineXPrismatique.Text = Formatte(sngOrigineXPrismatique)
+        tbOrigineYPrismatique.Text = Formatte(sngOrigineYPrismatique)
+        tbOrigineZPrismatique.Text = Formatte(sngOrigineZPrismatique)
+        tbDimensionX.Text = Formatte(sngDimensionX)
+        tbDimensionY.Text = Formatte(sngDimensionY)
+        tbDimensionZ.Text = Formatte(sngDimensionZ)
 
-        tbOrigineXCylindrique.Text = sngOrigineXCylindrique
-        tbOrigineYCylindrique.Text = sngOrigineYCylindrique
-        tbOrigineZCylindrique.Text = sngOrigineZCylindrique
-        tbDiametre.Text = sngDiametre
-        tbHauteur.Text = sngHauteur
+        tbOrigineXCylindrique.Text = Formatte(sngOrigineXCylindrique)
+        tbOrigineYCylindrique.Text = Formatte(sngOrigineYCylindrique)
+        tbOrigineZCylindrique.Text = Formatte(sngOrigineZCylindrique)
+        tbDiametre.Text = Formatte(sngDiametre)
+        tbHauteur.Text = Formatte(sngHauteur)
 
     End Sub
 

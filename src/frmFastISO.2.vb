@@ -607,8 +607,11 @@ Partial Public Class frmFastISO
 
                 'lancer l'impression !!
                 m_srDoc = New StreamReader(m_NomFichier)
-                m_pdDoc.Print()
-                m_srDoc.Close()
+                Try
+                    m_pdDoc.Print()
+                Finally
+                    m_srDoc.Close()
+                End Try
             End With
         End If
 
@@ -634,7 +637,7 @@ Partial Public Class frmFastISO
 
         ' MarginBounds.Height retourne la hauteur de la zone imprimable (Marge Haute et Marge Basse non comprises)
         ' iNombreLignesParPage est donc le nombre maximum de lignes qu'il est possible d'inscrire sur une page
-        iNombreLignesParPage = CInt(e.MarginBounds.Height / sngHauteurLigne)
+        iNombreLignesParPage = Int(e.MarginBounds.Height / sngHauteurLigne)
 
         Do While m_srDoc.Peek() <> -1
             'on boucle sur le fichier pour l'imprimer...
@@ -654,6 +657,7 @@ Partial Public Class frmFastISO
         ' m_srDoc keeps its position between PrintPage calls, so each page carries on where the
         ' previous one stopped. More pages are requested only while unread lines remain.
         e.HasMorePages = CType(IIf(m_srDoc.Peek() <> -1, True, False), Boolean)
+        objFonte.Dispose()
     End Sub
 
     Private Sub frmFastISO_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing

@@ -89,6 +89,9 @@ Partial Public Class frmFastISO
                             iRes = InStr("1234567890", sCar)
                             iPos2 += 1
                         Loop Until iPos2 > Len(sProgOri) Or iRes = 0
+                        ' A number that runs to the end of the text stops the scan on length, so
+                        ' iPos2 moves one more and its last digit is not copied.
+                        If iRes <> 0 Then iPos2 += 1
                         ' For "N10 G01" the scan stops on the space at 4 and this line leaves
                         ' iPos2 at 4. The space test moves it to 5 and the next line brings it
                         ' back to 4, so iPos = 4 and the outer increment resumes at "G", dropping
@@ -160,7 +163,7 @@ Partial Public Class frmFastISO
                             ' coordinates can come back rounded.
                             sNombreTemp = Replace(sNombreTemp, ".", ",")
                             sNombre = 1000 * Convert.ToSingle(sNombreTemp)
-                            sProgNettoye &= sNombre
+                            sProgNettoye &= Replace(sNombre, ",", ".")
                         End If
 
                         iPos2 += 1
@@ -175,7 +178,7 @@ Partial Public Class frmFastISO
                         sNombreTemp = Mid(sProgOri, iPos1 + 1)
                         sNombreTemp = Replace(sNombreTemp, ".", ",")
                         sNombre = 1000 * Convert.ToSingle(sNombreTemp)
-                        sProgNettoye &= sNombre
+                        sProgNettoye &= Replace(sNombre, ",", ".")
                         iPos2 += 1
 
                     End If
@@ -560,7 +563,7 @@ Partial Public Class frmFastISO
 
                         'Ici, on a donc trouvé un caractère fin de ligne (CR)
 
-                        If Mid(sCodeNettoye, iPos - 1, 1) = " " Then
+                        If iPos > 1 AndAlso Mid(sCodeNettoye, iPos - 1, 1) = " " Then
                             'Le retour chariot est précédé d'un espace
                             blnEspacesSupprimes = True
                         End If

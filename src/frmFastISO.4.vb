@@ -99,6 +99,8 @@ Partial Public Class frmFastISO
                             Else
                                 bCONT = False
                             End If
+                        Else
+                            bCONT = False
                         End If
                     Loop
 
@@ -556,7 +558,7 @@ Partial Public Class frmFastISO
             btnAnnuler.Hide()
             btnRemonter.Hide()
 
-            lblTitreListe.Text = sCommandeSelectionneePrecedente
+            lblTitreListe.Text = "Choix d'une commande"
 
             lbListeCommandes2.Hide()
             lbListeCommandes1.Show()

@@ -243,8 +243,9 @@ Partial Public Class frmFastISO
         If InStr(sTexteISO, "$") > 0 Then 'S'il reste des $, les autres substitutions de variable
         End If
 
-        ' An empty result means the command was not found, had no block, or a question got an
-        ' empty or "//" answer. Nothing is inserted then.
+        ' An empty result means the command was not found, had no block, had a @, # or $ marker
+        ' without its closing partner, or a question got an empty or "//" answer. Nothing is
+        ' inserted then.
         If sTexteISO <> "" Then AfficheISO(sTexteISO)
 
     End Sub
@@ -294,12 +295,14 @@ Partial Public Class frmFastISO
 
             Else
 
+                sr.Close()
                 MessageBox.Show("Pas de bloc ISO pour cette commande !", "Erreur", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 ChargeTexteISO = ""
 
             End If
         Else
 
+            sr.Close()
             MessageBox.Show("Commande non trouvée !", "Erreur", MessageBoxButtons.OK, MessageBoxIcon.Error)
             ChargeTexteISO = ""
 
@@ -332,7 +335,7 @@ Partial Public Class frmFastISO
             Else  'S'il n'y a pas ce second @, on n'affiche rien ! mais ça ne correspond pas...
 
                 MessageBox.Show("Il doit y avoir deux @ dans la ligne <" + sTexteIso + "> du fichier machine " + ModuleFastISO.sFichierMachine + ".", "Erreur", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                AfficheAide = sTexteIso
+                AfficheAide = ""
                 sAide = ""
 
             End If
@@ -377,11 +380,11 @@ Partial Public Class frmFastISO
                         sValeurSaisie = "//" 'réestimuler la prochaine ligne du programme
                     ElseIf sValeurSaisie = "/" Then
                         ' Walk back to the space before the marker so the word it belongs to goes
-                        ' too. "G0 X#Cote# Y5" answered with "/" gives "G0 Y5". A space must come
-                        ' before the marker for this walk to stop.
-                        Do
+                        ' too. "G0 X#Cote# Y5" answered with "/" gives "G0 Y5". With no space
+                        ' before the marker, the walk stops at the block's first character.
+                        Do While posDiezeOuvrant > 1 And Mid(sTexteIso, posDiezeOuvrant, 1) <> " "
                             posDiezeOuvrant = posDiezeOuvrant - 1
-                        Loop Until Mid(sTexteIso, posDiezeOuvrant, 1) = " "
+                        Loop
                         sValeurSaisie = "" 'si jamais on veut enlever tout le bloc
                     End If
                     If sValeurSaisie <> "//" Then
@@ -405,7 +408,7 @@ Partial Public Class frmFastISO
             Else  'S'il n'y a pas ce second #, on n'affiche rien ! mais ça ne correspond pas...
 
                 MessageBox.Show("Il doit y avoir deux # dans la ligne <" + sTexteIso + "> du fichier machine " + ModuleFastISO.sFichierMachine + ".", "Erreur", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                DemandeValeur = sTexteIso
+                DemandeValeur = ""
 
             End If
 
@@ -604,7 +607,7 @@ Partial Public Class frmFastISO
             Else  'S'il n'y a pas ce second $, on n'affiche rien ! mais ça ne correspond pas...
 
                 MessageBox.Show("Il doit y avoir un 2ème caractère ""$"" dans la spécification de la variable système dans la commande " + ModuleFastISO.sCRLF + "<" + sTexte + ">" + ModuleFastISO.sCRLF + "du fichier machine " + ModuleFastISO.sFichierMachine + ".", "Erreur", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                SubstitueVariable = sTexte
+                SubstitueVariable = ""
 
             End If
 
@@ -664,7 +667,7 @@ Partial Public Class frmFastISO
                         iPasszOuPasszPrecedent = iPositionEntreeISO
                         iPositionEntreeISO = InStrRev(sTexteDejaISO, sLF, iPasszOuPasszPrecedent - 1)
                         'On cherche la position entre le N du dernier bloc et la fin du passz précédent
-                        If iPositionEntreeISO <> 0 Then sPassz = Mid(sTexteDejaISO, iPositionEntreeISO + 1, iPasszOuPasszPrecedent - (iPositionEntreeISO + 1))
+                        sPassz = Mid(sTexteDejaISO, iPositionEntreeISO + 1, iPasszOuPasszPrecedent - (iPositionEntreeISO + 1))
                     Loop 'On continue à chercher tant qu'il n'y a pas de N ou que l'on n'est pas revenu au départ
                     If Strings.Left(sPassz, 1) = "N" Then
                         If InStr(sPassz, " ") > 2 Then
@@ -779,7 +782,7 @@ Partial Public Class frmFastISO
                     If sF = sFprecedent Then
                         If (sF = "G0" Or sF = "G1") Then
 
-                            sTexteISOaInserer = Strings.Left(sTexteISOaInserer, iPositionPremierEspace) + "  " + Mid(sTexteISOaInserer, InStr(iPositionPremierEspace + 1, sTexteISOaInserer, " "))
+                            sTexteISOaInserer = Strings.Left(sTexteISOaInserer, iPositionPremierEspace) + "  " + Mid(sTexteISOaInserer, iPositionPremierEspace + 1 + Len(sF))
                         End If
                     End If
                 End If

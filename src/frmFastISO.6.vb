@@ -26,7 +26,7 @@ Partial Public Class frmFastISO
         For ligne = 1 To NombreLignes
             LigneISO = LTrim(IsoleLigne(Prgm, NombreLignes, ligne))
             pos2 = DonnePosLigne(Prgm, NombreLignes, ligne, fin)
-            If InStr("Nn", Strings.Left(LigneISO, 1)) > 0 Then
+            If Len(LigneISO) > 0 And InStr("Nn", Strings.Left(LigneISO, 1)) > 0 Then
                 ' La ligne commence par N... c'est un début de bloc
                 LigneISO = Mid(LigneISO, 2)
                 ' on cherche à savoir quel est le numéro actuel de ce bloc
@@ -105,6 +105,9 @@ Partial Public Class frmFastISO
                             ' the rest from the first non-digit. Example: with old N20 renumbered
                             ' to 40, "... N20 ..." becomes "... N40 ...".
                             LigneISO = Strings.Left(LigneISO, posN) & LTrim(Str(Num_Lignes(pasindbloc, 2))) & Mid(LigneISO, pos)
+                            ' pos moves to the new number's last digit, so the search resumes
+                            ' right after it whatever the length of the new number.
+                            pos = posN + Len(LTrim(Str(Num_Lignes(pasindbloc, 2))))
                         Else
                             ' Message d'erreur
                             MsgBox("Correspondance de blocs non trouvée. La renumérotation ne sera pas complète", MsgBoxStyle.OkOnly, "Problème !")
@@ -465,7 +468,7 @@ Partial Public Class frmFastISO
             ' two-character break whose sLF is at position 8, fin is 6 and the line is positions 1
             ' to 6. When no sLF follows, the line runs to the end of Prgm.
             fin = InStr(debut + 1, Prgm, sLF) - 2 ' Assigne le retour de fin de la ligne trouvée par la condition
-            If fin < 1 Then fin = Len(Prgm)
+            If fin < debut - 1 Then fin = Len(Prgm)
             DonnePosLigne = debut
         Else
             ' -1 marks an empty program or a line number outside 1 to NombreLignes. IsoleLigne

@@ -1105,6 +1105,7 @@ Partial Public Class frmFastISO
                         If sngOutils(CInt(sngCorrectionD), 1) <> 0 Then
                             sngRD = sngOutils(CInt(sngCorrectionD), 1)
                         Else
+                            sngRD = 0
                             ' This is reported once, and only when the tool outline is
                             ' requested. The flag set here stops the message on later blocks
                             ' and also switches off the compensated path.
@@ -1128,17 +1129,18 @@ Partial Public Class frmFastISO
                     End If
 
                     If sngParamBloc(i, iColXISO) <> -1 Then 'si déplacement
-                        ' Blocks that come before the first one programming X (likewise Y, Z)
-                        ' were given 0 or a carried value at parse time. They are redrawn from
-                        ' the start point instead, so the path does not jump to 0. Columns 2, 3
-                        ' and 4 are X, Y and Z whatever the simulation plane.
-                        If iNumBlocI_X_Arrivee > i Then
+                        ' Blocks that come before the first one programming X (likewise Y, Z),
+                        ' or all of them when no block programs it, were given 0 or a carried
+                        ' value at parse time. They are redrawn from the start point instead, so
+                        ' the path does not jump to 0. Columns 2, 3 and 4 are X, Y and Z
+                        ' whatever the simulation plane.
+                        If iNumBlocI_X_Arrivee > i Or iNumBlocI_X_Arrivee = 0 Then
                             sngParamBloc(i, 2) = sngXDepartSimulation
                         End If
-                        If iNumBlocJ_Y_Arrivee > i Then
+                        If iNumBlocJ_Y_Arrivee > i Or iNumBlocJ_Y_Arrivee = 0 Then
                             sngParamBloc(i, 3) = sngYDepartSimulation
                         End If
-                        If iNumBlocK_Z_Arrivee > i Then
+                        If iNumBlocK_Z_Arrivee > i Or iNumBlocK_Z_Arrivee = 0 Then
                             sngParamBloc(i, 4) = sngZDepartSimulation
                         End If
 
@@ -2049,7 +2051,9 @@ Partial Public Class frmFastISO
                                         ' offset radii, the offset circles do not meet. B is
                                         ' then projected radially onto each offset circle, and
                                         ' the tool rolls round B at the tool radius between
-                                        ' the two projections. For example, centre 0,0, R1 =
+                                        ' the two projections, clockwise under G41 and
+                                        ' counter-clockwise under G42, as at an outside corner
+                                        ' between lines. For example, centre 0,0, R1 =
                                         ' 10, B at 10,0 and a corrected radius of 12 give the
                                         ' first point 12,0.
                                         If Sqrt((sngXCentre2 - sngXCentre1) ^ 2 + (sngYCentre2 - sngYCentre1) ^ 2) > sngR1Corrige + sngR2Corrige Then
@@ -2061,13 +2065,13 @@ Partial Public Class frmFastISO
                                             If bG2I = True Then
                                                 If blnSimulAnime = True Then TracerOutilAnime("archoraire", sngXSimC, sngYSimC, sngXI, sngYI, sngXCentre1, sngYCentre1, sngRD)
                                                 TracerArcCercle(g, penDeplacementRapide, "HORAIRE", sngXO, sngYO, sngEchelle, sngXSimC, sngYSimC, sngXI, sngYI, sngXCentre1, sngYCentre1, 0, "Arc de cercle en CRO")
-                                                If blnSimulAnime = True Then TracerOutilAnime("archoraire", sngXI, sngYI, sngXI2, sngYI2, sngXcalc, sngYcalc, sngRD)
-                                                TracerArcCercle(g, penDeplacementRapide, "TRIGO", sngXO, sngYO, sngEchelle, sngXI, sngYI, sngXI2, sngYI2, sngXcalc, sngYcalc, 0, "Arc de cercle en CRO")
+                                                If blnSimulAnime = True Then TracerOutilAnime(If(bG41, "archoraire", "arctrigo"), sngXI, sngYI, sngXI2, sngYI2, sngXcalc, sngYcalc, sngRD)
+                                                TracerArcCercle(g, penDeplacementRapide, If(bG41, "HORAIRE", "TRIGO"), sngXO, sngYO, sngEchelle, sngXI, sngYI, sngXI2, sngYI2, sngXcalc, sngYcalc, 0, "Arc de cercle en CRO")
                                             Else
                                                 If blnSimulAnime = True Then TracerOutilAnime("arctrigo", sngXSimC, sngYSimC, sngXI, sngYI, sngXCentre1, sngYCentre1, sngRD)
                                                 TracerArcCercle(g, penDeplacementRapide, "TRIGO", sngXO, sngYO, sngEchelle, sngXSimC, sngYSimC, sngXI, sngYI, sngXCentre1, sngYCentre1, 0, "Arc de cercle en CRO")
-                                                If blnSimulAnime = True Then TracerOutilAnime("arctrigo", sngXI, sngYI, sngXI2, sngYI2, sngXcalc, sngYcalc, sngRD)
-                                                TracerArcCercle(g, penDeplacementRapide, "HORAIRE", sngXO, sngYO, sngEchelle, sngXI, sngYI, sngXI2, sngYI2, sngXcalc, sngYcalc, 0, "Arc de cercle en CRO")
+                                                If blnSimulAnime = True Then TracerOutilAnime(If(bG41, "archoraire", "arctrigo"), sngXI, sngYI, sngXI2, sngYI2, sngXcalc, sngYcalc, sngRD)
+                                                TracerArcCercle(g, penDeplacementRapide, If(bG41, "HORAIRE", "TRIGO"), sngXO, sngYO, sngEchelle, sngXI, sngYI, sngXI2, sngYI2, sngXcalc, sngYcalc, 0, "Arc de cercle en CRO")
                                             End If
                                             TracerCercle(g, penDeplacementInterpolationLineaire, sngXO, sngYO, sngEchelle, sngXI, sngYI, sngRD)
                                             TracerCercle(g, penDeplacementInterpolationLineaire, sngXO, sngYO, sngEchelle, sngXI2, sngYI2, sngRD)
@@ -2075,18 +2079,38 @@ Partial Public Class frmFastISO
                                             sngYSimN = sngYI2
                                         Else
                                             'intersection des deux arcs décalés
-                                            sngPenteDroite = (sngXCentre1 - sngXCentre2) / (sngYCentre2 - sngYCentre1)
-                                            ' Subtracting the two circle equations gives the
-                                            ' straight line through both crossings, y = m·x + b;
-                                            ' solving for y divides by 2(yCentre2 − yCentre1).
-                                            ' That line is then substituted back into the first
-                                            ' offset circle.
-                                            sngOrigineDroite = (sngR1Corrige ^ 2 - sngR2Corrige ^ 2 + sngXCentre2 ^ 2 - sngXCentre1 ^ 2 + sngYCentre2 ^ 2 - sngYCentre1 ^ 2) / (2 * (sngYCentre2 - sngYCentre1))
-                                            sngAi = 1 + sngPenteDroite ^ 2
-                                            sngBi = -2 * sngXCentre1 + 2 * sngPenteDroite * sngOrigineDroite - 2 * sngPenteDroite * sngYCentre1
-                                            sngCi = sngXCentre1 ^ 2 + sngYCentre1 ^ 2 + sngOrigineDroite ^ 2 - 2 * sngOrigineDroite * sngYCentre1 - sngR1Corrige ^ 2
+                                            If Abs(sngYCentre2 - sngYCentre1) < 0.001 Then
+                                                ' Centres at the same height: the line through
+                                                ' both crossings is vertical, at the x below, and
+                                                ' the first offset circle is solved for y there.
+                                                ' Concentric arcs meet where B projects onto it.
+                                                If Abs(sngXCentre2 - sngXCentre1) < 0.001 Then
+                                                    sngXI = sngXCentre1 + (sngXcalc - sngXCentre1) * sngR1Corrige / sngR1
+                                                Else
+                                                    sngXI = (sngR1Corrige ^ 2 - sngR2Corrige ^ 2 + sngXCentre2 ^ 2 - sngXCentre1 ^ 2) / (2 * (sngXCentre2 - sngXCentre1))
+                                                End If
+                                                sngAi = 1
+                                                sngBi = -2 * sngYCentre1
+                                                sngCi = (sngXI - sngXCentre1) ^ 2 + sngYCentre1 ^ 2 - sngR1Corrige ^ 2
+                                            Else
+                                                sngPenteDroite = (sngXCentre1 - sngXCentre2) / (sngYCentre2 - sngYCentre1)
+                                                ' Subtracting the two circle equations gives the
+                                                ' straight line through both crossings, y = m·x + b;
+                                                ' solving for y divides by 2(yCentre2 − yCentre1).
+                                                ' That line is then substituted back into the first
+                                                ' offset circle.
+                                                sngOrigineDroite = (sngR1Corrige ^ 2 - sngR2Corrige ^ 2 + sngXCentre2 ^ 2 - sngXCentre1 ^ 2 + sngYCentre2 ^ 2 - sngYCentre1 ^ 2) / (2 * (sngYCentre2 - sngYCentre1))
+                                                sngAi = 1 + sngPenteDroite ^ 2
+                                                sngBi = -2 * sngXCentre1 + 2 * sngPenteDroite * sngOrigineDroite - 2 * sngPenteDroite * sngYCentre1
+                                                sngCi = sngXCentre1 ^ 2 + sngYCentre1 ^ 2 + sngOrigineDroite ^ 2 - 2 * sngOrigineDroite * sngYCentre1 - sngR1Corrige ^ 2
+                                            End If
                                             sngDelta = sngBi ^ 2 - 4 * sngAi * sngCi
-                                            If sngDelta > 0 Then
+                                            If Abs(sngYCentre2 - sngYCentre1) < 0.001 And sngDelta > -0.001 Then
+                                                ' Of the two heights, the one on B's side of the
+                                                ' centres is the crossing nearer B.
+                                                sngXSimN = sngXI
+                                                sngYSimN = (-sngBi + Sign(sngYcalc - sngYCentre1) * Sqrt(Abs(sngDelta))) / (2 * sngAi)
+                                            ElseIf sngDelta > 0 Then
                                                 sngXI = (-sngBi + Sqrt(sngDelta)) / (2 * sngAi)
                                                 sngXI2 = (-sngBi - Sqrt(sngDelta)) / (2 * sngAi)
                                                 sngYI = sngPenteDroite * sngXI + sngOrigineDroite

@@ -89,6 +89,7 @@ Partial Public Class frmFastISO
                             "(Code erreur à communiquer : E016" & ControlChars.Cr & _
                             "ERREUR dans la programmation de FastISO", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End If
+        pinceauOutilAfficheTrajectoire.Dispose()
 
     End Sub
 

@@ -605,7 +605,7 @@ Partial Class frmGravISO
         Me.tbProgrammeGravure.Location = New System.Drawing.Point(296, 261)
         Me.tbProgrammeGravure.Multiline = True
         Me.tbProgrammeGravure.Name = "tbProgrammeGravure"
-        Me.tbProgrammeGravure.ReadOnly = True
+        Me.tbProgrammeGravure.ReadOnly = False
         Me.tbProgrammeGravure.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.tbProgrammeGravure.Size = New System.Drawing.Size(240, 304)
         Me.tbProgrammeGravure.TabIndex = 7

@@ -777,7 +777,7 @@ Public Class frmGravISO
                             If Len(sLigneGravure) = 0 Then
                                 ' Il y a accident de syntaxe dans le fichier police utilisé
                                 ' On alerte l'utilisateur
-                                sMessageErreur &= ("Erreur [1] Ligne < " & Microsoft.VisualBasic.Left(sLigneGravure, 1) & " >  : Caractère inconnu ou ligne vide.") & sCRLF
+                                sMessageErreur &= ("Erreur [1] Ligne < " & sCaractereACalculer & " >  : Caractère inconnu ou ligne vide.") & sCRLF
                                 ' Setting the flag stops the character loop after this character
                                 ' and opens the error form at the end.
                                 bLigneValide = 1
@@ -793,6 +793,7 @@ Public Class frmGravISO
                                     ' moves one pitch right, because X offsets depend on the
                                     ' position in the text, not on what was drawn.
                                     tbProgrammeGravure.Text &= sLigne & sCRLF
+                                    lngCompteurLigneProg = lngCompteurLigneProg + 10
 
                                 Else
                                     ' Manifestement, la ligne de description est trop courte

@@ -130,15 +130,16 @@ Public Class frmIGES
         sngDimensionTraceMM = Math.Max(sngXPlusGrand - sngXPlusPetit, sngYPlusGrand - sngYPlusPetit)
         sngDimensionTracePixels = Math.Max(pbGraphiqueIGES.Width, pbGraphiqueIGES.Height) - 40          'On ne veut pas que la figure touche le bord, donc 40 pixels
         ' For example, 480 px gives 440 px; with a 110 mm extent the scale is 4 px per mm.
-        sngEchelle = sngDimensionTracePixels / sngDimensionTraceMM       'En pixels par mm
+        ' A profile with no extent (no element) keeps 1 px per mm.
+        sngEchelle = If(sngDimensionTraceMM > 0, sngDimensionTracePixels / sngDimensionTraceMM, 1)       'En pixels par mm
 
         ' 5% of the drawing size, halved, is left as a margin, then the share of the width lying
         ' left of zero. For example, 440 px with X from -10 to 100 gives 11 + 440 * 10 / 110 = 51
-        ' px.
-        sngXO = (sngDimensionTracePixels * 0.05) / 2 + sngDimensionTracePixels * Math.Abs(sngXPlusPetit) / (sngXPlusGrand - sngXPlusPetit)
+        ' px. With no width (every X at 0) that share is 0, and likewise for Y below.
+        sngXO = (sngDimensionTracePixels * 0.05) / 2 + If(sngXPlusGrand > sngXPlusPetit, sngDimensionTracePixels * Math.Abs(sngXPlusPetit) / (sngXPlusGrand - sngXPlusPetit), 0)
         ' Screen Y grows downward, so the origin is measured up from the bottom, 20 px lower. For
         ' example, 440 px with Y from -20 to 90 gives 440 - 80 + 20 = 380 px.
-        sngYO = sngDimensionTracePixels - sngDimensionTracePixels * Math.Abs(sngYPlusPetit) / (sngYPlusGrand - sngYPlusPetit) + 20
+        sngYO = sngDimensionTracePixels - If(sngYPlusGrand > sngYPlusPetit, sngDimensionTracePixels * Math.Abs(sngYPlusPetit) / (sngYPlusGrand - sngYPlusPetit), 0) + 20
 
         'On trace l'axe des X
         TracerSegment(g, PinceauNoirFin, sngXO, sngYO, sngEchelle, sngXPlusPetit, 0, sngXPlusGrand, 0)
@@ -166,6 +167,9 @@ Public Class frmIGES
 
             'Détermine de façon cyclique la couleur s'y rapportant...
             iCompteurCouleurs = iCompteurCouleurs + 1
+            ' The previous element's pen and brush are released before new ones are made.
+            p.Dispose()
+            SolidBrushColor.Dispose()
             If iCompteurCouleurs = 1 Then
                 p = New Pen(Color.Blue, 2)
                 SolidBrushColor = New SolidBrush(Color.Blue) 'La police sera de la même couleur générale que l'élément
@@ -215,6 +219,9 @@ Public Class frmIGES
             End If
 
         Next
+        p.Dispose()
+        SolidBrushColor.Dispose()
+        g.Dispose()
 
 
     End Sub

@@ -20,7 +20,8 @@ Public Class CommandesTests
     <Fact>
     Public Sub ChangeMachine_ReloadsNameAndLists_AndACommandWithoutBlockSaysSo()
         Dim fichier = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Machines", "Essai tour.FMC")
-        File.WriteAllText(fichier, "' Machine d'essai" & vbLf & "Essai" & vbLf & "|Sous-commande" & vbLf & "||||N G4 F1" & vbLf & "Sans bloc" & vbLf)
+        File.WriteAllText(fichier, "' Machine d'essai" & vbLf & "Essai" & vbLf & "|Sous-commande" & vbLf & "||||N G4 F1" & vbLf & "Macro" & vbLf &
+                          "||||N G65 P#1" & vbLf & "Mot" & vbLf & "||||X#/Cote X# Y5" & vbLf & "Ligne" & vbLf & "||||N G1" & vbLf & "Sans bloc" & vbLf)
         Try
             Sur(Sub()
                     Dim fen = Demarrer()
@@ -31,7 +32,7 @@ Public Class CommandesTests
                                    End Sub, Action(Of Form)))
                     fen.mnuFichierChangerMachine.PerformClick()
                     Assert.Equal("Essai tour", fen.lblMachine.Text)
-                    Assert.Equal({"Essai", "Sans bloc"}, fen.lbListeCommandes1.Items.Cast(Of String))
+                    Assert.Equal({"Essai", "Macro", "Mot", "Ligne", "Sans bloc"}, fen.lbListeCommandes1.Items.Cast(Of String))
                     Assert.True(fen.lbListeCommandes1.Visible)
                     Assert.False(fen.lbListeCommandes2.Visible)
                     Assert.False(fen.btnRemonter.Visible)
@@ -40,6 +41,19 @@ Public Class CommandesTests
                     Choisir(fen.lbListeCommandes1, "Sans bloc")
                     Assert.Equal({"Pas de bloc ISO pour cette commande !"}, Messages)
                     Assert.Equal("", fen.tbProgrammeISO.Text)
+                    ' A # without its partner is reported once and nothing is inserted
+                    Repondre(DialogResult.OK)
+                    Choisir(fen.lbListeCommandes1, "Macro")
+                    Assert.StartsWith("Il doit y avoir deux # dans la ligne <N G65 P#1>", Messages.Last())
+                    Assert.Equal("", fen.tbProgrammeISO.Text)
+                    ' "/" to a question in the block's first word drops that word
+                    Repondre(Saisir("/"))
+                    Choisir(fen.lbListeCommandes1, "Mot")
+                    Assert.Equal(" Y5", fen.tbProgrammeISO.Text)
+                    ' A block whose only word repeats the last G1 keeps its number alone
+                    fen.tbProgrammeISO.Text = "N10 G1 X5"
+                    Choisir(fen.lbListeCommandes1, "Ligne")
+                    Assert.Equal("N10 G1 X5" & vbCrLf & "N20   ", fen.tbProgrammeISO.Text)
                 End Sub)
         Finally
             File.Delete(fichier)

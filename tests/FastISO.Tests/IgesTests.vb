@@ -28,14 +28,15 @@ Public Class IgesTests
     <Fact>
     Public Sub InsertIgesProfile_ChainsLinesAndArcsIntoBlocks()
         ' 1: line (0 ; 0)-(20 ; 0); 2: arc round (20 ; 10) from (20 ; 0) to (30 ; 10);
-        ' 3: arc round (40 ; 10) from (40 ; 20) to (30 ; 10), on two records; 4: line (50 ; 20)-(40 ; 20)
+        ' 3: arc round (40 ; 10) from (40 ; 20) to (30 ; 10), on two records; 4: line (50 ; 20)-(40 ; 20);
+        ' then a blank line after the terminate record
         Dim fichier = Programme("profil.igs",
             P("110,0.,0.,0.,20.,0.,0.;", 1, 1),
             P("100,0.,20.,10.,20.,0.,30.,10.;", 3, 2),
             P("100,0.,40.,10.,40.,20.,", 5, 3),
             P("30.,10.;", 5, 4),
             P("110,50.,20.,0.,40.,20.,0.;", 7, 5),
-            "S      1G      1D      8P      5".PadRight(72) & "T      1")
+            "S      1G      1D      8P      5".PadRight(72) & "T      1", "", "")
         Dim r = blnProfilIgesR, abs = blnIJabsolu
         Try
             Sur(Sub()

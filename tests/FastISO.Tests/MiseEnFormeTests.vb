@@ -133,6 +133,9 @@ Public Class MiseEnFormeTests
                 Assert.Equal(L("N10 G0 X0", "N20 G79 N10 (N10)", "G79 N99"),
                              Outil(fen, fen.mnuOutilsRenumeroterBlocs, L("N5 G0 X0", "  n7 G79 N5 (N5)", "G79 N99"), Y, OK))
                 Assert.Equal("Correspondance de blocs non trouvée. La renumérotation ne sera pas complète", Messages(1))
+                ' Empty lines, the first one included, stay empty and get no number
+                Assert.Equal(L("", "N10 G0 X0", "", "N20 G79 N10"), Outil(fen, fen.mnuOutilsRenumeroterBlocs, L("", "N5 G0 X0", "", "N7 G79 N5"), Y))
+                Assert.Single(Messages)
             End Sub)
     End Sub
 
@@ -184,6 +187,8 @@ Public Class MiseEnFormeTests
                 ' An unclosed "(" protects the rest of its line only; a lone LF gets its CR.
                 Assert.Equal(L("G0 (note x", "X1"), Outil(fen, fen.mnuOutilsNettoyerCodeISO, vbCrLf & "g0 (note x" & vbLf & "x1", OK))
                 Assert.Equal(L("Nettoyage effectué !", "", "Le code ISO a été forcé en majuscules."), Messages.Single())
+                ' A forbidden first character removed leaves a line break first
+                Assert.Equal(L("", "G0 X1"), Outil(fen, fen.mnuOutilsNettoyerCodeISO, "é" & vbCrLf & "g0 x1", OK))
                 blnForcerMajuscules = False
                 Assert.Equal("g0 x1", Outil(fen, fen.mnuOutilsNettoyerCodeISO, "g0 x1"))
                 Assert.Empty(Messages)

@@ -103,6 +103,16 @@ Public Class SimulationTests
                   Assert.True(Trace(fen, bmp, 15, 18, Color.Green))
                   Assert.False(Trace(fen, bmp, 15, -2, Color.Green))
                   Assert.False(Trace(fen, bmp, 32, 10, Color.Green))
+                  ' Arcs whose centres are level: the second arc's offset starts at their junction,
+                  ' for an S of two tangent arcs (inside the second) and two concentric halves (outside)
+                  bmp = Simuler(fen, False, {"G0 X-10 Y-10", "G1 G41 D1 X-10 Y0", "G2 X10 Y0 I10 J0", "G3 X30 Y0 I10 J0", "G1 G40 X30 Y-10"})
+                  Assert.True(Trace(fen, bmp, 20, -8, Color.Green))
+                  bmp = Simuler(fen, False, {"G0 X20 Y-10", "G1 G41 D1 X10 Y0", "G2 X-10 Y0 I-10 J0", "G2 X10 Y0 I10 J0", "G1 G40 X20 Y10"})
+                  Assert.True(Trace(fen, bmp, 0, 12, Color.Green))
+                  ' A D whose radius is 0 puts the compensated path back on the profile
+                  fen.cbTraceOutil.Checked = False
+                  bmp = Simuler(fen, False, {"G0 X-10 Y-10", "G1 G41 D1 X0 Y0", "G1 D2 X30 Y0", "G1 X30 Y20", "G1 G40 X20 Y30"})
+                  Assert.False(Trace(fen, bmp, 15, 2, Color.Green))
               End Sub)
     End Sub
 
@@ -121,6 +131,10 @@ Public Class SimulationTests
                   Assert.False(Trace(fen, bmp, 5, 5, Color.Orange))
                   Assert.True(Trace(fen, bmp, 14.95, 5.05, Color.Orange))
                   Assert.False(Trace(fen, bmp, 12.83, 7.17, Color.Orange))
+                  ' G42 round the outside corner of two arcs whose offsets do not meet: below B
+                  bmp = Simuler(fen, True, {"G0 X-10 Y-8", "G1 G42 D1 X-10 Y0", "G2 X0 Y0 I5 J-2", "G2 X10 Y0 I5 J-2", "G1 G40 X10 Y-8"})
+                  Assert.True(Trace(fen, bmp, 0, -4, Color.Orange))
+                  Assert.False(Trace(fen, bmp, 0, 4, Color.Orange))
               End Sub)
     End Sub
 
@@ -156,6 +170,11 @@ Public Class SimulationTests
                       fen.cbAfficherLeBrut.Checked = False
                       bmp = Simuler(fen, False, {"G0 X0 Y0", "G1 X20 Y10"})
                       Assert.Equal(0, Compte(bmp, Color.Gray))
+                      ' A fractional value shown, then kept by OK whatever the decimal separator
+                      sngHauteur = 2.5
+                      Repondre(CType(Sub(f) Ctl(Of Button)(f, "btnOk").PerformClick(), Action(Of Form)))
+                      fen.btnDefinirBrut.PerformClick()
+                      Assert.Equal(2.5F, sngHauteur)
                   End Sub)
         Finally
             blnBrutPrismatique = True : blnBrutCylindrique = False : blnOrigineCentre = True : blnOrigineCoin = False
