@@ -434,17 +434,14 @@ Partial Public Class frmFastISO
 #Region "Menu Fichier"
     Public Sub FichierNouveau()
 
-        Dim sReponse As String
-        sReponse = CType(MessageBox.Show("Créer un nouveau programme ISO ?", "Nouveau", _
-                                 MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1), String)
-        ' MessageBox.Show returns a DialogResult, and CType turns it into its numeric text, so Yes
-        ' arrives as "6" and No as "7". With Option Strict Off the string is then compared to the
-        ' number. Changing sReponse to a DialogResult would require replacing these literals.
-        If sReponse = 6 Then 'votre réponse était YES
+        Dim resReponse As DialogResult
+        resReponse = MessageBox.Show("Créer un nouveau programme ISO ?", "Nouveau", _
+                                 MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
+        If resReponse = DialogResult.Yes Then 'votre réponse était YES
             If m_EtatDocEC = enumEtatDoc.NouveauModif Or m_EtatDocEC = enumEtatDoc.ExistantModif Then
-                sReponse = CType(MessageBox.Show("Attention ! Le programme courant n'a pas été sauvegardé." + Chr(13) + Chr(13) + _
-                "Etes-vous sûr de vouloir perdre les modifications pour passer à un nouveau programme ?", "Confirmation !", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2), String)
-                If sReponse = 7 Then Exit Sub
+                resReponse = MessageBox.Show("Attention ! Le programme courant n'a pas été sauvegardé." + Chr(13) + Chr(13) + _
+                "Etes-vous sûr de vouloir perdre les modifications pour passer à un nouveau programme ?", "Confirmation !", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2)
+                If resReponse = DialogResult.No Then Exit Sub
             End If
 
             'ok on lance la procédure de création de nouveau programme
@@ -460,14 +457,14 @@ Partial Public Class frmFastISO
         End If
     End Sub
     Private Sub FichierOuvrir()
-        Dim sReponse As String
+        Dim resReponse As DialogResult
 
         'Check si des modifs sont en cours : dans ce cas il faut demander confirmation car sinon
         ' les modifs seront perdues s'il clique sur YES 
         If m_EtatDocEC = enumEtatDoc.NouveauModif Or m_EtatDocEC = enumEtatDoc.ExistantModif Then
-            sReponse = CType(MessageBox.Show("Attention ! Le programme courant n'a pas été sauvegardé." + Chr(13) + Chr(13) + _
-                "Etes-vous sûr de vouloir perdre les modifications pour passer à un autre programme ?", "Confirmation !", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2), String)
-            If sReponse = 7 Then Exit Sub 'Cancel
+            resReponse = MessageBox.Show("Attention ! Le programme courant n'a pas été sauvegardé." + Chr(13) + Chr(13) + _
+                "Etes-vous sûr de vouloir perdre les modifications pour passer à un autre programme ?", "Confirmation !", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2)
+            If resReponse = DialogResult.No Then Exit Sub 'Cancel
         End If
 
         With dlgOuvrir
@@ -560,14 +557,13 @@ Partial Public Class frmFastISO
         End With
     End Sub
     Public Sub FichierImprimer()
-        Dim sReponse As String
 
 
         ' Printing reads m_NomFichier from disk, so an unsaved edit would not appear on paper.
         ' That is why a save is demanded first.
         If m_EtatDocEC = enumEtatDoc.NouveauModif Or m_EtatDocEC = enumEtatDoc.ExistantModif Then
-            sReponse = CType(MessageBox.Show("Attention ! Le programme courant n'a pas été sauvegardé." + Chr(13) + Chr(13) + _
-            "Vous devez l'enregistrer avant d'imprimer.", "Imprimer", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1), String)
+            MessageBox.Show("Attention ! Le programme courant n'a pas été sauvegardé." + Chr(13) + Chr(13) + _
+            "Vous devez l'enregistrer avant d'imprimer.", "Imprimer", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
         Else
 
 
@@ -656,18 +652,18 @@ Partial Public Class frmFastISO
 
         ' m_srDoc keeps its position between PrintPage calls, so each page carries on where the
         ' previous one stopped. More pages are requested only while unread lines remain.
-        e.HasMorePages = CType(IIf(m_srDoc.Peek() <> -1, True, False), Boolean)
+        e.HasMorePages = m_srDoc.Peek() <> -1
         objFonte.Dispose()
     End Sub
 
     Private Sub frmFastISO_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         'le but de cette event est de confirmer que l'on quitte FastISO
         'évenement déclenché, par Alt+F4
-        Dim sReponse As String
+        Dim resReponse As DialogResult
 
-        sReponse = CType(MessageBox.Show("Vous allez quitter FastISO. Ok ?", "Quitter", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2), String)
-        If sReponse = 7 Then
-            ' 7 is DialogResult.No; setting Cancel keeps the form open.
+        resReponse = MessageBox.Show("Vous allez quitter FastISO. Ok ?", "Quitter", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2)
+        If resReponse = DialogResult.No Then
+            ' Setting Cancel keeps the form open.
             e.Cancel = True 'l'utiliser a répondu NO à la boîte de dialogue : surtout ne pas quitter FastISO !!
         Else
             'si l'utilisateur n'a pas annulé la demande de fermeture de FastISO, alors on continue...
@@ -678,12 +674,12 @@ Partial Public Class frmFastISO
                 ' car il n'a pas de nom le bougre !!! alors qu'il y a un autre cas —> Existant Modif, ici c'est facile,
                 'car il me reste le nom de fichier associé donc je peux sauvegarder...
 
-                sReponse = CType(MessageBox.Show("Attention ! Le programme courant n'a pas été sauvegardé." + Chr(13) + Chr(13) + _
-                "Etes-vous sûr de vouloir perdre les modifications en quittant FastISO ?", "Quitter : confirmation !", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2), String)
+                resReponse = MessageBox.Show("Attention ! Le programme courant n'a pas été sauvegardé." + Chr(13) + Chr(13) + _
+                "Etes-vous sûr de vouloir perdre les modifications en quittant FastISO ?", "Quitter : confirmation !", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2)
 
                 ' Quitting with unsaved changes saves nothing; answering No is the only way to
                 ' keep them.
-                If sReponse = 7 Then
+                If resReponse = DialogResult.No Then
                     e.Cancel = True
                 End If
 

@@ -640,26 +640,23 @@ Partial Public Class frmFastISO
     End Sub
 
     Private Sub btnSimuler_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSimuler.Click
-        Dim sRépondre As String
-        Dim bPasAPas As Boolean
-
-        bPasAPas = False
+        Dim resReponse As DialogResult
 
         If m_EtatDocEC = enumEtatDoc.NouveauModif Or m_EtatDocEC = enumEtatDoc.ExistantModif Then
 
             ' No is the default button, so pressing Enter does not start an unsaved simulation.
-            sRépondre = MessageBox.Show("Attention ! Le programme courant n'a pas été sauvegardé." & sCRLF & _
+            resReponse = MessageBox.Show("Attention ! Le programme courant n'a pas été sauvegardé." & sCRLF & _
                                         "Il est conseillé de le sauvegarder avant de lancer la simulation, au cas où il y aurait un plantage..." & sCRLF & sCRLF & _
                                         "Etes-vous sûr de vouloir lancer la simulation sans avoir préalablement sauvegardé votre programme ?", _
                                         "Simulation", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2)
 
-            If sRépondre = vbYes Then
-                TracerGraphique(bPasAPas)
+            If resReponse = DialogResult.Yes Then
+                TracerGraphique(False)
             End If
 
         Else
 
-            TracerGraphique(bPasAPas)
+            TracerGraphique(False)
 
         End If
     End Sub
@@ -667,25 +664,22 @@ Partial Public Class frmFastISO
 
     Private Sub btnSimulerPasAPas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSimulerPasAPas.Click
 
-        Dim sRépondre As String
-        Dim bPasAPas As Boolean
-
-        bPasAPas = True
+        Dim resReponse As DialogResult
 
         If m_EtatDocEC = enumEtatDoc.NouveauModif Or m_EtatDocEC = enumEtatDoc.ExistantModif Then
 
-            sRépondre = MessageBox.Show("Attention ! Le programme courant n'a pas été sauvegardé." & sCRLF & _
+            resReponse = MessageBox.Show("Attention ! Le programme courant n'a pas été sauvegardé." & sCRLF & _
                                         "Il est conseillé de le sauvegarder avant de lancer la simulation, au cas où il y aurait un plantage..." & sCRLF & sCRLF & _
                                         "Etes-vous sûr de vouloir lancer la simulation sans avoir préalablement sauvegardé votre programme ?", _
                                         "Simulation", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2)
 
-            If sRépondre = vbYes Then
-                TracerGraphique(bPasAPas)
+            If resReponse = DialogResult.Yes Then
+                TracerGraphique(True)
             End If
 
         Else
 
-            TracerGraphique(bPasAPas)
+            TracerGraphique(True)
 
         End If
     End Sub

@@ -256,7 +256,7 @@ Public Class frmGravISO
         ' fermer GravIso de manière impromptue : un programme de gravure 
         ' qui n'a pas été collé dans FastISO serait perdu.
 
-        Dim RetourUsager As String
+        Dim RetourUsager As DialogResult
 
         RetourUsager = MessageBox.Show("Vous allez quitter GravIso et retourner dans FastISO. Si vous n'avez pas collé le programme que vous venez éventuellement de faire dans GravIso, il sera perdu. Ok ?", "Sortie de GravIso", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
 
