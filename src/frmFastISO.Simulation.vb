@@ -23,8 +23,7 @@ Partial Public Class frmFastISO
         Dim sBlocs(10000) As String
         ' Row 0 is a seed row holding the start point and G90 mode, so the previous-row
         ' lookups on the first block have something to read. Rows 1 to nblignes hold the
-        ' parsed blocks. Columns are addressed through the iCol names below, except where the
-        ' code reads 1 or 8 directly, which are iColCodeG and iColRCircInterp. The table holds
+        ' parsed blocks. Columns are addressed through the iCol names below. The table holds
         ' at most 10000 block rows.
         Dim sngParamBloc(10000, 12) As Single
         ' iColXISO is 0 on move rows and -1 on rows that only carry a D. The drawing loop and
@@ -275,17 +274,16 @@ Partial Public Class frmFastISO
                             sngParamBloc(i, iColCodeG) = 1
                             G1G2G3Traite = True
                         Else
-                            ' Column 1 is iColCodeG. A G code other than 0 to 3 or 92 leaves
-                            ' the previous block's motion code in place, which makes the
-                            ' motion mode modal. On the first row this reads the seed row,
-                            ' whose code is 0, so a program that starts without G0 to G3 is
-                            ' drawn as rapid moves.
-                            sngParamBloc(i, iColCodeG) = sngParamBloc(i - 1, 1) 'on prend l'ancienne 
+                            ' A G code other than 0 to 3 or 92 leaves the previous block's
+                            ' motion code in place, which makes the motion mode modal. On the
+                            ' first row this reads the seed row, whose code is 0, so a program
+                            ' that starts without G0 to G3 is drawn as rapid moves.
+                            sngParamBloc(i, iColCodeG) = sngParamBloc(i - 1, iColCodeG) 'on prend l'ancienne 
                         End If
                         iPositionCodeG = iPositionCodeG + 1
                     Loop While InStr(iPositionCodeG, sBloc, "G") > 0 And G1G2G3Traite = False
                 Else
-                    sngParamBloc(i, iColCodeG) = sngParamBloc(i - 1, 1) 'on prend l'ancienne
+                    sngParamBloc(i, iColCodeG) = sngParamBloc(i - 1, iColCodeG) 'on prend l'ancienne
                 End If
 
                 'On récupère la valeur de la coordonnée X à l'arrivée
@@ -1166,13 +1164,13 @@ Partial Public Class frmFastISO
                             ' The lookahead reads the next row. After the last block that row
                             ' was never filled, so it reads as a G0 towards 0,0 with no
                             ' compensation code.
-                            If sngParamBloc(i + 1, 1) = 0 Then
+                            If sngParamBloc(i + 1, iColCodeG) = 0 Then
                                 bG0J = True
-                            ElseIf sngParamBloc(i + 1, 1) = 1 Then
+                            ElseIf sngParamBloc(i + 1, iColCodeG) = 1 Then
                                 bG1J = True
-                            ElseIf sngParamBloc(i + 1, 1) = 2 Then
+                            ElseIf sngParamBloc(i + 1, iColCodeG) = 2 Then
                                 bG2J = True
-                            ElseIf sngParamBloc(i + 1, 1) = 3 Then
+                            ElseIf sngParamBloc(i + 1, iColCodeG) = 3 Then
                                 bG3J = True
                             End If
                         Else
@@ -1514,7 +1512,7 @@ Partial Public Class frmFastISO
                                     'Enchaînement G1 - G2/G3
                                     '*****************************************
                                     blnArretTraitementRayon = False
-                                    sngRayon = sngParamBloc(i + 1, 8)
+                                    sngRayon = sngParamBloc(i + 1, iColRCircInterp)
                                     sngDemiCorde = sngBC / 2
                                     If sngRayon = 0 Then
                                         sngXCentre = sngParamBloc(i + 1, iColI)
@@ -1955,7 +1953,7 @@ Partial Public Class frmFastISO
                                         End If
                                     End If
                                     'Centre et rayon de l'arc du bloc suivant
-                                    sngR2 = sngParamBloc(i + 1, 8)
+                                    sngR2 = sngParamBloc(i + 1, iColRCircInterp)
                                     If sngR2 = 0 Then
                                         sngXCentre2 = sngParamBloc(i + 1, iColI)
                                         sngYCentre2 = sngParamBloc(i + 1, iColJ)
@@ -2130,7 +2128,7 @@ Partial Public Class frmFastISO
                                                     "Bloc :" & vbCr &
                                                     "       " & sBlocs(i) & vbCr &
                                                     "Impossible de calculer la trajectoire du centre outil" & vbCr &
-                                                    "entre ce bloc (G" & sngParamBloc(i, iColCodeG) & ")et le bloc suivant (G" & sngParamBloc(i + 1, 1) & ")." & vbCr &
+                                                    "entre ce bloc (G" & sngParamBloc(i, iColCodeG) & ")et le bloc suivant (G" & sngParamBloc(i + 1, iColCodeG) & ")." & vbCr &
                                                     "Les coordonnées spécifiées dans votre programme ne" & vbCr &
                                                     "permettent pas mathématiquement de trouver de solution." & vbCr &
                                                     "(Code erreur à communiquer au concepteur de FastISO" & vbCr &
