@@ -63,10 +63,9 @@ Partial Public Class frmFastISO
         Dim sngYDebutBloc As Single = sngYDepartSimulation
         Dim sngZDebutBloc As Single = 0
         Dim sngXcalc, sngYcalc As Single
-        Dim sngXAvantDernier, sngYAvantDernier As Single
         Dim sngXCentre, sngYCentre As Single
         Dim sngRayon As Single = 0
-        Dim sngXMini, sngYMini, sngZMini, sngXMaxi, sngYMaxi, sngZMaxi, sngXMaximum As Single
+        Dim sngXMini, sngYMini, sngZMini, sngXMaxi, sngYMaxi, sngZMaxi As Single
 
         'Types de déplacement du bloc courant (I) et du bloc suivant (J)
         '****************************************************************
@@ -112,25 +111,16 @@ Partial Public Class frmFastISO
         '****************************************************************
 
         Dim penNoirMMPleine As New Pen(Color.Black, 1)
-        Dim penBleuMMPleine As New Pen(Color.Blue, 1)
-        Dim penRougeMMPleine As New Pen(Color.Red, 1)
         Dim penVertMMPleine As New Pen(Color.Green, 1)
         Dim penBleuMMPointille As New Pen(Color.Blue, 1)
         penBleuMMPointille.DashStyle = Drawing2D.DashStyle.Dot
-        Dim penNoirPixelPleine As New Pen(Color.Black, 2)
         Dim penBleuPixelPleine As New Pen(Color.Blue, 2)
         Dim penVertPixelPleine As New Pen(Color.Green, 2)
         Dim penKakiMMPleine As New Pen(Color.DarkKhaki, 2)
-        Dim penRougePixelPleine As New Pen(Color.Red, 2)
-        Dim penRougePixelBold As New Pen(Color.Red, 4)
-        Dim penBleuPixelPointille As New Pen(Color.Blue, 2)
         Dim penGrisePixelBold As New Pen(Color.Gray, 4)
-        penBleuPixelPointille.DashStyle = Drawing2D.DashStyle.Dot
         Dim sbrosseBLack As New SolidBrush(Color.Black)
         Dim sbrosseRed As New SolidBrush(Color.Red)
-        Dim sbrosseBlue As New SolidBrush(Color.Blue)
         Dim sbrosseDarkMagenta As New SolidBrush(Color.DarkMagenta)
-        Dim fontArial9Regular As New Font("Arial", 9, FontStyle.Regular)
         Dim fontARial9Bold As New Font("Arial", 9, FontStyle.Bold)
         Dim penDeplacementRapide As New Pen(Color.Black, 1)
         Dim penDeplacementInterpolationLineaire As New Pen(Color.Black, 1)
@@ -967,7 +957,6 @@ Partial Public Class frmFastISO
                 'On trace les axes X-Y-Z en MM
                 '***********************************************************************************
                 If sPlanSimulation = "XY" Then '--------------------------------------------------------
-                    sngXMaximum = Math.Max(sngXMaxi, sngYMaxi)
                     TracerSegment(g, penNoirMMPleine, sngXO, sngYO, sngEchelle,
                                    sngXMini, 0, sngXMaxi, 0)
                     RemplirSecteur_px(g, sbrosseBLack, sngXO, sngYO, sngEchelle,
@@ -983,7 +972,6 @@ Partial Public Class frmFastISO
                                  1, sngYMaxi + 0.5, 0, 0)
 
                 ElseIf sPlanSimulation = "XZ" Then '--------------------------------------------------------
-                    sngXMaximum = Math.Max(sngXMaxi, sngYMaxi)
                     'on trace les axes X et Z en MM
                     TracerSegment(g, penNoirMMPleine, sngXO, sngYO, sngEchelle,
                                     sngXMini, 0, sngXMaxi, 0)
@@ -999,7 +987,6 @@ Partial Public Class frmFastISO
                     TracerTexte(g, "Z", fontARial9Bold, sbrosseRed, sngXO, sngYO, sngEchelle,
                                1, sngZMaxi + 0.5, 0, 0)
                 ElseIf sPlanSimulation = "YZ" Then '--------------------------------------------------------
-                    sngXMaximum = Math.Max(sngYMaxi, sngZMaxi)
                     'on trace les axes Y et Z en MM
                     TracerSegment(g, penNoirMMPleine, sngXO, sngYO, sngEchelle,
                                     sngYMini, 0, sngYMaxi, 0)
@@ -1201,37 +1188,19 @@ Partial Public Class frmFastISO
                         ElseIf bG2I = True And sngParamBloc(i, iColRCircInterp) = 0 Then
                             sngXCentre = sngParamBloc(i, iColI)
                             sngYCentre = sngParamBloc(i, iColJ)
-                            sngXAvantDernier = 0
-                            sngYAvantDernier = 0
                             TracerArcCercle(g, penDeplacementRapide, "HORAIRE", sngXO, sngYO, sngEchelle,
                                 sngXDebutBloc, sngYDebutBloc, sngXcalc, sngYcalc, sngXCentre, sngYCentre, 0, sBlocs(i))
                         ElseIf bG2I = True And sngParamBloc(i, iColRCircInterp) <> 0 Then
                             sngRayon = sngParamBloc(i, iColRCircInterp)
-                            If i > 2 Then
-                                sngXAvantDernier = sngParamBloc(i - 2, 2)
-                                sngYAvantDernier = sngParamBloc(i - 2, 3)
-                            Else
-                                sngXAvantDernier = sngXDepartSimulation
-                                sngYAvantDernier = sngYDepartSimulation
-                            End If
                             TracerArcCercle(g, penDeplacementRapide, "HORAIRE", sngXO, sngYO, sngEchelle,
                                 sngXDebutBloc, sngYDebutBloc, sngXcalc, sngYcalc, 0, 0, sngRayon, sBlocs(i))
                         ElseIf bG3I = True And sngParamBloc(i, iColRCircInterp) = 0 Then
                             sngXCentre = sngParamBloc(i, iColI)
                             sngYCentre = sngParamBloc(i, iColJ)
-                            sngXAvantDernier = 0
-                            sngYAvantDernier = 0
                             TracerArcCercle(g, penDeplacementRapide, "TRIGO", sngXO, sngYO, sngEchelle,
                                 sngXDebutBloc, sngYDebutBloc, sngXcalc, sngYcalc, sngXCentre, sngYCentre, 0, sBlocs(i))
                         ElseIf bG3I = True And sngParamBloc(i, iColRCircInterp) > 0 Then
                             sngRayon = sngParamBloc(i, iColRCircInterp)
-                            If i > 2 Then
-                                sngXAvantDernier = sngParamBloc(i - 2, iColX)
-                                sngYAvantDernier = sngParamBloc(i - 2, iColY)
-                            Else
-                                sngXAvantDernier = sngXDepartSimulation
-                                sngYAvantDernier = sngYDepartSimulation
-                            End If
                             TracerArcCercle(g, penDeplacementRapide, "TRIGO", sngXO, sngYO, sngEchelle,
                                 sngXDebutBloc, sngYDebutBloc, sngXcalc, sngYcalc, 0, 0, sngRayon, sBlocs(i))
                         End If
