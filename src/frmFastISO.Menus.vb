@@ -17,7 +17,6 @@ Partial Public Class frmFastISO
     Dim n As Integer
     Dim bCONT As Boolean
     Dim sDATA As String
-    Dim bCONTDATA As Boolean
     Dim iCodeElement As Integer
     Dim sngPointAX As Single
     Dim sngPointAY As Single
@@ -25,7 +24,7 @@ Partial Public Class frmFastISO
     Dim sngPointBY As Single
     Dim sngPointCX As Single
     Dim sngPointCY As Single
-    Dim sngPtXX As Single
+    Dim sngRayon As Single
     Dim bSensGeoSegment As Boolean
     Dim iCompteur1 As Integer
     Dim iCompteur2 As Integer
@@ -65,7 +64,6 @@ Partial Public Class frmFastISO
             ' Lines are indexed from 1 to j, and index 0 is left unused.
             ReDim sIGES(j)
             sProfilIGES = ""
-            bCONTDATA = True
             ' Elements are numbered from 1, so row 0 of sngProfil is never filled.
             iCompteur2 = 0
 
@@ -253,8 +251,8 @@ Partial Public Class frmFastISO
                         
                         ' R is the distance from the end point to the centre. For example, B(10 ;
                         ' 0) with C(0 ; 0) gives R10.
-                        sngPtXX = CSng(Math.Sqrt((sngPointBX - sngProfil(iCompteur1, 5)) ^ 2 + (sngPointBY - sngProfil(iCompteur1, 6)) ^ 2))
-                        sProgrammeIGES = sProgrammeIGES & " R" & Formatte(sngPtXX) & sCRLF
+                        sngRayon = CSng(Math.Sqrt((sngPointBX - sngProfil(iCompteur1, 5)) ^ 2 + (sngPointBY - sngProfil(iCompteur1, 6)) ^ 2))
+                        sProgrammeIGES = sProgrammeIGES & " R" & Formatte(sngRayon) & sCRLF
                     Else
 
                         If blnIJabsolu Then
@@ -325,8 +323,8 @@ Partial Public Class frmFastISO
                             sProgrammeIGES = sProgrammeIGES & " X" & Formatte(sngPointBX) & " Y" & Formatte(sngPointBY)
 
                             If blnProfilIgesR Then
-                                sngPtXX = CSng(Math.Sqrt((sngPointBX - sngProfil(iCompteur2, 5)) ^ 2 + (sngPointBY - sngProfil(iCompteur2, 6)) ^ 2))
-                                sProgrammeIGES = sProgrammeIGES & " R" & Formatte(sngPtXX) & sCRLF
+                                sngRayon = CSng(Math.Sqrt((sngPointBX - sngProfil(iCompteur2, 5)) ^ 2 + (sngPointBY - sngProfil(iCompteur2, 6)) ^ 2))
+                                sProgrammeIGES = sProgrammeIGES & " R" & Formatte(sngRayon) & sCRLF
                             Else
                                 If blnIJabsolu Then
                                     sProgrammeIGES = sProgrammeIGES & " I" & Formatte(sngProfil(iCompteur2, 5)) & " J" & Formatte(sngProfil(iCompteur2, 6)) & sCRLF
@@ -711,11 +709,9 @@ Partial Public Class frmFastISO
         Dim bIntroOptionsEffectuees As Boolean
         Dim MonFluxLecture As StreamReader
         Dim sLigne As String
-        Dim hEvent As Integer
 
         bIntroOptionsEffectuees = False
 
-        hEvent = 0
         MonFluxLecture = File.OpenText(sFichierMachine)
         sLigne = MonFluxLecture.ReadLine
 

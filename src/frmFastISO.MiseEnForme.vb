@@ -18,7 +18,7 @@ Partial Public Class frmFastISO
             Dim sProgOri As String = tbProgrammeISO.Text
             Dim sProgNettoye As String = ""
             Dim sCar As String
-            Dim iPos As String = 1
+            Dim iPos As Integer = 1
             Do
                 'On récupère le caractère à la position i.
                 sCar = Mid(sProgOri, iPos, 1)
@@ -134,9 +134,8 @@ Partial Public Class frmFastISO
             Dim iPos1 As Integer = 1, iPos2 As Integer
             Dim iRes As Integer = 0
             Dim sNombreTemp As String
-            Dim sNombre As Single
+            Dim sngNombre As Single
 
-            Dim iDebutNombre As Integer = 1
             Dim blnInCommentaire As Boolean = False
 
 
@@ -162,8 +161,8 @@ Partial Public Class frmFastISO
                             ' separator. Single keeps about 7 significant digits, so long
                             ' coordinates can come back rounded.
                             sNombreTemp = Replace(sNombreTemp, ".", ",")
-                            sNombre = 1000 * Convert.ToSingle(sNombreTemp)
-                            sProgNettoye &= Replace(sNombre, ",", ".")
+                            sngNombre = 1000 * Convert.ToSingle(sNombreTemp)
+                            sProgNettoye &= Replace(sngNombre, ",", ".")
                         End If
 
                         iPos2 += 1
@@ -177,8 +176,8 @@ Partial Public Class frmFastISO
                         'On traite ce cas pour que le dernier nombre soit également mis à jour
                         sNombreTemp = Mid(sProgOri, iPos1 + 1)
                         sNombreTemp = Replace(sNombreTemp, ".", ",")
-                        sNombre = 1000 * Convert.ToSingle(sNombreTemp)
-                        sProgNettoye &= Replace(sNombre, ",", ".")
+                        sngNombre = 1000 * Convert.ToSingle(sNombreTemp)
+                        sProgNettoye &= Replace(sngNombre, ",", ".")
                         iPos2 += 1
 
                     End If
@@ -188,8 +187,6 @@ Partial Public Class frmFastISO
                     ' which is then copied. For "X1.5 Y2" the space at 5 ends the number, iPos2 is
                     ' 6, iPos1 becomes 4 and the space at 5 is copied next.
                     iPos1 = iPos2 - 2
-
-                    iDebutNombre = iPos1 + 1
 
                 Else
                     sProgNettoye += sCar
@@ -226,9 +223,8 @@ Partial Public Class frmFastISO
             Dim iPos1 As Integer = 1, iPos2 As Integer
             Dim iRes As Integer = 0
             Dim sNombreTemp As String
-            Dim sNombre As Single
+            Dim sngNombre As Single
 
-            Dim iDebutNombre As Integer = 1
             Dim blnInCommentaire As Boolean = False
 
 
@@ -250,10 +246,10 @@ Partial Public Class frmFastISO
 
                             sNombreTemp = Mid(sProgOri, iPos1 + 1, iPos2 - iPos1 - 1)
                             sNombreTemp = Replace(sNombreTemp, ".", ",")
-                            sNombre = Convert.ToSingle(sNombreTemp) / 1000
+                            sngNombre = Convert.ToSingle(sNombreTemp) / 1000
                             ' A Single is formatted with the current culture's decimal separator,
                             ' so a comma is turned back into "." for the ISO text.
-                            sProgNettoye += Replace(sNombre, ",", ".")
+                            sProgNettoye += Replace(sngNombre, ",", ".")
                         End If
 
                         iPos2 += 1
@@ -264,16 +260,14 @@ Partial Public Class frmFastISO
                         'On traite ce cas pour que le dernier nombre soit également mis à jour
                         sNombreTemp = Mid(sProgOri, iPos1 + 1)
                         sNombreTemp = Replace(sNombreTemp, ".", ",")
-                        sNombre = Convert.ToSingle(sNombreTemp) / 1000
-                        sProgNettoye += Replace(sNombre, ",", ".")
+                        sngNombre = Convert.ToSingle(sNombreTemp) / 1000
+                        sProgNettoye += Replace(sngNombre, ",", ".")
                         iPos2 += 1
                     End If
 
                     ' Works as in Convertir_mm_micron: iPos1 moves to the last digit so the ending
                     ' character is copied on the next pass.
                     iPos1 = iPos2 - 2
-
-                    iDebutNombre = iPos1 + 1
 
                 Else
                     sProgNettoye += sCar
@@ -379,13 +373,10 @@ Partial Public Class frmFastISO
                            "Souhaitez-vous continuer ?",
                            "Numérotation des points",
                            MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-            ' This is a working copy of the start number, so the call receives this local and not
-            ' iNumPointDepart.
-            Dim iNumPoint As Integer = iNumPointDepart
             Dim sProgOri As String = tbProgrammeISO.Text
             ' The text box changes only when NumPoints returns 0, and it gets sProgOri as it
             ' stands after the call.
-            If NumPoints(sProgOri, iNumPoint) = 0 Then
+            If NumPoints(sProgOri, iNumPointDepart) = 0 Then
                 tbProgrammeISO.Text = sProgOri
             End If
         End If
@@ -397,11 +388,10 @@ Partial Public Class frmFastISO
                            "Souhaitez-vous continuer ?",
                            "Renumérotation des points",
                            MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-            Dim iNumPoint As Integer = iNumPointDepart
             Dim sProgOri As String = tbProgrammeISO.Text
             ' The text box changes only when RenumPoints returns 0, and it gets sProgOri as it
             ' stands after the call.
-            If RenumPoints(sProgOri, iNumPoint) = 0 Then
+            If RenumPoints(sProgOri, iNumPointDepart) = 0 Then
                 tbProgrammeISO.Text = sProgOri
             End If
         End If

@@ -133,8 +133,8 @@ Partial Public Class frmFastISO
         ' Aligne les commentaires presents dans le programme ISO selon la largeur d'écran ISO
         Dim ligne As Integer
         Dim pos As Integer
-        Dim ComP As Integer
-        Dim CDP As Integer
+        Dim PosCommentaire As Integer
+        Dim LongueurLigne As Integer
         Dim ChaineGauche As String
         Dim ChaineDroite As String
         Dim NombreLignes As Integer
@@ -143,8 +143,6 @@ Partial Public Class frmFastISO
         If Strings.Right(Prgm, 1) <> sLF Then NombreLignes += 1
         Dim fini As Boolean
         Dim Lignes(NombreLignes) As String ' Chaque 'ligne' du programme
-        Dim LongFinProg As Integer
-        LongFinProg = 0
         ' Etape 1 : Coupe chaque ligne pour enlever les espaces en trop entre chaque mot
         For ligne = 1 To NombreLignes
             Lignes(ligne) = LTrim(IsoleLigne(Prgm, NombreLignes, ligne))                      ' lit une ligne de programme dans la mémoire
@@ -161,28 +159,26 @@ Partial Public Class frmFastISO
                     fini = True
                 End If
             Loop ' While fini = False
-            ' Vérifie que la ligne est plus longue que la précédente
-            If Len(Lignes(ligne)) > LongFinProg Then LongFinProg = Len(Lignes(ligne))
         Next ligne
         'Etape 2 : Repositionne les commentaires
         For ligne = 1 To NombreLignes
-            ComP = InStr(Lignes(ligne), "(") ' Trouve le début d'un commentaire
-            CDP = Len(Lignes(ligne)) ' Donne la longueur de la chaine sur une ligne ISO
+            PosCommentaire = InStr(Lignes(ligne), "(") ' Trouve le début d'un commentaire
+            LongueurLigne = Len(Lignes(ligne)) ' Donne la longueur de la chaine sur une ligne ISO
             ' Lines that start with a comment, lines of 2 characters or fewer, and lines already
             ' at or over the width are only space-collapsed.
-            If ComP > 0 Then
+            If PosCommentaire > 0 Then
                 ' Il y a un commentaire dans le bloc
-                If ComP > 1 Then
-                    If CDP < iLargeurEcranISO Then
-                        If CDP > 2 Then
-                            ChaineGauche = Strings.Left(Lignes(ligne), ComP - 1)
-                            ChaineDroite = Strings.Right(Lignes(ligne), CDP - ComP + 1)
+                If PosCommentaire > 1 Then
+                    If LongueurLigne < iLargeurEcranISO Then
+                        If LongueurLigne > 2 Then
+                            ChaineGauche = Strings.Left(Lignes(ligne), PosCommentaire - 1)
+                            ChaineDroite = Strings.Right(Lignes(ligne), LongueurLigne - PosCommentaire + 1)
                             ' Pads the text before the comment with spaces so the whole line is
                             ' exactly iLargeurEcranISO long and the comment ends at the right
-                            ' edge. Example: with a width of 40 and "G0 X10 (A)" (CDP 10, ComP 8),
-                            ' the left part grows from 7 to 37 characters, and adding the 3 of
-                            ' "(A)" gives 40.
-                            Lignes(ligne) = LSet(ChaineGauche, ComP - 1 + (iLargeurEcranISO - CDP)) & ChaineDroite
+                            ' edge. Example: with a width of 40 and "G0 X10 (A)" (LongueurLigne
+                            ' 10, PosCommentaire 8), the left part grows from 7 to 37 characters,
+                            ' and adding the 3 of "(A)" gives 40.
+                            Lignes(ligne) = LSet(ChaineGauche, PosCommentaire - 1 + (iLargeurEcranISO - LongueurLigne)) & ChaineDroite
                         End If
                     End If
                 End If
