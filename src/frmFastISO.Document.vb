@@ -399,9 +399,9 @@ Partial Public Class frmFastISO
         btnRemonter.Hide()
 
         'charchement des options puis des commandes
-        Dim sOptionsChangees As Boolean
-        sOptionsChangees = ChargeOptions()
-        If sOptionsChangees Then
+        Dim blnOptionsChangees As Boolean
+        blnOptionsChangees = ChargeOptions()
+        If blnOptionsChangees Then
             MessageBox.Show("***********************************************************" + Chr(13) + _
             "Chargement de la machine ***" + sNomMachine + " ***" + Chr(13) + _
             "**********************************************************" + Chr(13) + _
@@ -410,11 +410,11 @@ Partial Public Class frmFastISO
             "de dialogue : Menu 'Outils' 'Options'.", "FastISO : Options", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
 
-        Dim CtrlCommandesChargees As Integer
-        CtrlCommandesChargees = ChargeCommandes1()
+        Dim iNombreCommandesChargees As Integer
+        iNombreCommandesChargees = ChargeCommandes1()
         ' A count above 0 shows the command list; otherwise the list stays hidden and an error is
         ' shown.
-        If CtrlCommandesChargees > 0 Then
+        If iNombreCommandesChargees > 0 Then
             lblTitreListe.Text = "Choix d'une commande"
             lbListeCommandes1.Show()
             lbListeCommandes1.Focus()
@@ -725,9 +725,9 @@ Partial Public Class frmFastISO
 #Region "Menu Outils"
 
     Private Sub CorrecteursOutils()
-        Dim frmOptions As New frmFastCRO
-        frmOptions.ShowDialog()
-        frmOptions.Close()
+        Dim frmCorrecteurs As New frmFastCRO
+        frmCorrecteurs.ShowDialog()
+        frmCorrecteurs.Close()
 
 
     End Sub
@@ -744,8 +744,7 @@ Partial Public Class frmFastISO
         Dim ctrl_utilisateurok As DialogResult
         Dim txt_ctrl_utilisateur As String
         Dim ctrl_utilisateurtitre As String
-        Dim Incr_ctrl_utilisateur As Integer
-        Dim PasRENUM As Integer
+        Dim iCodeRetour As Integer
 
         txt_ctrl_utilisateur = "Cette fonction va renuméroter les blocs par pas de " + CStr(iPasRenumerotation) _
                                 + " (valeur paramétrée dans les options)." + sCRLF + _
@@ -757,14 +756,13 @@ Partial Public Class frmFastISO
         If ctrl_utilisateurok = DialogResult.Yes Then
             'Ok
             'on lance RenumeroterBlocs avec le pas par défaut. Il est définit dans la fonction ChargeOptions.
-            PasRENUM = iPasRenumerotation
             Dim txt_RenumBloc As String
             txt_RenumBloc = tbProgrammeISO.Text
 
-            Incr_ctrl_utilisateur = RenumBlocs(txt_RenumBloc, PasRENUM)
+            iCodeRetour = RenumBlocs(txt_RenumBloc, iPasRenumerotation)
             ' The textbox is replaced only when RenumBlocs returns 0; any other return leaves the
             ' program untouched. Setting Text marks the document modified through TextChanged.
-            If Incr_ctrl_utilisateur = 0 Then 'code erreur 0 dans RENUM. Tout s'est bien passé.
+            If iCodeRetour = 0 Then 'code erreur 0 dans RENUM. Tout s'est bien passé.
                 tbProgrammeISO.Text = txt_RenumBloc
             End If
         End If
@@ -775,8 +773,7 @@ Partial Public Class frmFastISO
         Dim ctrl_utilisateurok As DialogResult
         Dim txt_ctrl_utilisateur As String
         Dim ctrl_utilisateurtitre As String
-        Dim Incr_ctrl_utilisateur As Integer
-        Dim LargeurEcran As Integer
+        Dim iCodeRetour As Integer
 
         txt_ctrl_utilisateur = "Cette fonction va aligner les commentaires avec un écran de largeur " + CStr(iLargeurEcranISO) _
                                 + " (valeur paramétrée dans les options)." + _
@@ -790,13 +787,12 @@ Partial Public Class frmFastISO
         If ctrl_utilisateurok = DialogResult.Yes Then
             'Ok
             'on lance ALIGN_COMM avec la largeur d'écran par défaut. Il est définite dans la fonction ChargeOptions.
-            LargeurEcran = iLargeurEcranISO
             Dim txt_Align_Comm As String
             txt_Align_Comm = Replace(Replace(tbProgrammeISO.Text, sCRLF, sLF), sLF, sCRLF)
 
-            Incr_ctrl_utilisateur = AlignComm(txt_Align_Comm, LargeurEcran)
+            iCodeRetour = AlignComm(txt_Align_Comm, iLargeurEcranISO)
             ' Same rule as for renumbering: only a return of 0 from AlignComm replaces the text.
-            If Incr_ctrl_utilisateur = 0 Then 'code erreur 0 dans AlignComm. Tout s'est bien passé.
+            If iCodeRetour = 0 Then 'code erreur 0 dans AlignComm. Tout s'est bien passé.
                 tbProgrammeISO.Text = txt_Align_Comm
             End If
         End If
@@ -807,7 +803,7 @@ Partial Public Class frmFastISO
         Dim ctrl_utilisateurok As DialogResult
         Dim txt_ctrl_utilisateur As String
         Dim ctrl_utilisateurtitre As String
-        Dim Incr_ctrl_utilisateur As Integer
+        Dim iPos As Integer
 
         txt_ctrl_utilisateur = "Cette fonction va ajouter des points virgules à la fin de chaque ligne." + sCRLF + _
                                 "Une fois cette opération effectuée, vous ne pourrez pas revenir en arrière et retrouver l'ancien état du programme." + _
@@ -815,7 +811,7 @@ Partial Public Class frmFastISO
                                 "Souhaitez-vous continuer ?"
         ctrl_utilisateurtitre = "Ajouter des ; en fin de ligne"
 
-        Dim Pgrommeoriginal As String
+        Dim sProgramme As String
         Dim C_pgr As String
         Dim C_avant As String
         Dim C_avant2 As String
@@ -826,28 +822,28 @@ Partial Public Class frmFastISO
             'Nettoyage dans un premier temps.
             Call NettoyerCodeISO()
 
-            Pgrommeoriginal = tbProgrammeISO.Text
+            sProgramme = tbProgrammeISO.Text
             'Ajout des points virgules
             'on va lire caractère par caractère jusqu'à trouver un retour à la ligne caractérisé par (CR + LF). 
             'Le cas échéant, on ajoute un ;
 
-            Incr_ctrl_utilisateur = 1
+            iPos = 1
             ' The body always runs once. On empty text nothing matches and the loop ends with the
             ' text unchanged.
             Do
                 'caractère courant
-                C_pgr = Mid(Pgrommeoriginal, Incr_ctrl_utilisateur, 1)
+                C_pgr = Mid(sProgramme, iPos, 1)
 
                 'caractère précédent
-                If Incr_ctrl_utilisateur > 1 Then
-                    C_avant = Mid(Pgrommeoriginal, Incr_ctrl_utilisateur - 1, 1)
+                If iPos > 1 Then
+                    C_avant = Mid(sProgramme, iPos - 1, 1)
                 Else
                     C_avant = ""
                 End If
 
                 'caractère d'avant le précédent
-                If Incr_ctrl_utilisateur > 2 Then
-                    C_avant2 = Mid(Pgrommeoriginal, Incr_ctrl_utilisateur - 2, 1)
+                If iPos > 2 Then
+                    C_avant2 = Mid(sProgramme, iPos - 2, 1)
                 Else
                     C_avant2 = ""
                 End If
@@ -859,31 +855,31 @@ Partial Public Class frmFastISO
                     If C_avant2 = ";" Or C_avant2 = "%" Then
                     Else
                         'ajout ok, caractère d'avant pas un %
-                        Pgrommeoriginal = Microsoft.VisualBasic.Left(Pgrommeoriginal, Incr_ctrl_utilisateur - 2) + ";" + sCR + Mid(Pgrommeoriginal, Incr_ctrl_utilisateur)
+                        sProgramme = Microsoft.VisualBasic.Left(sProgramme, iPos - 2) + ";" + sCR + Mid(sProgramme, iPos)
                         ' The old CR was replaced by ";" plus CR, so the text grew by one
                         ' character and the LF moved one place right. Example: with "G1" CR LF
                         ' "G2", at position 4 the text becomes "G1;" CR LF "G2", the LF sits at 5,
                         ' and after the next increment the position is 6, the next "G".
-                        Incr_ctrl_utilisateur = Incr_ctrl_utilisateur + 1
+                        iPos = iPos + 1
                         'On passe de 1 alors que l'on a ajouté 2 caractères à la chaine original.
                     End If
 
-                ElseIf Incr_ctrl_utilisateur = Len(Pgrommeoriginal) And C_pgr <> sLF And C_pgr <> "%" And C_pgr <> ";" Then
+                ElseIf iPos = Len(sProgramme) And C_pgr <> sLF And C_pgr <> "%" And C_pgr <> ";" Then
                     'Si le dernier caractère est le % ou un ";", c'est peine perdu, on applique pas la substitution ";".
                     'Ajout ok, caractère d'avant pas un %
-                    Pgrommeoriginal = Pgrommeoriginal + ";"
+                    sProgramme = sProgramme + ";"
 
                 Else
 
                     'pas la fin de ligne ou le dernier caractère : on passe son chemin
                 End If
 
-                Incr_ctrl_utilisateur = Incr_ctrl_utilisateur + 1
+                iPos = iPos + 1
 
-            Loop Until Incr_ctrl_utilisateur > Len(Pgrommeoriginal)
+            Loop Until iPos > Len(sProgramme)
 
             'Alors ici on peut mettre le texte modifié dans la textbox
-            tbProgrammeISO.Text = Pgrommeoriginal
+            tbProgrammeISO.Text = sProgramme
 
         End If
 
