@@ -491,7 +491,7 @@ Partial Public Class frmFastISO
         End If
 
         Dim Saisie As New frmFastSaisieValeur
-        Dim bValMin As Boolean
+        Dim bValeurCorrecte As Boolean
 
         Do
             Saisie.lblSaisie.Text = sTexte
@@ -500,13 +500,13 @@ Partial Public Class frmFastISO
             ' "/" and "//" skip the range check. Val reads only the leading number, so "12abc"
             ' passes as 12 and is inserted as typed. Empty or non-numeric text counts as 0.
             If sValeurSaisie <> "//" And sValeurSaisie <> "/" And sIntervalleEtFormat <> "" Then
-                bValMin = (Val(sValeurSaisie) >= borne1 And Val(sValeurSaisie) <= borne2)
+                bValeurCorrecte = (Val(sValeurSaisie) >= borne1 And Val(sValeurSaisie) <= borne2)
             Else
-                bValMin = True
+                bValeurCorrecte = True
             End If
 
-            If Not bValMin Then MessageBox.Show("Valeur incorrecte.", "FastISO : saisie de la valeur", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        Loop Until bValMin
+            If Not bValeurCorrecte Then MessageBox.Show("Valeur incorrecte.", "FastISO : saisie de la valeur", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Loop Until bValeurCorrecte
 
         Saisie.Close()
 
@@ -625,8 +625,8 @@ Partial Public Class frmFastISO
         Dim iPositionEntreeISO As Integer
         Dim iNMax As Integer
         Dim iNligneActuel As Integer
-        Dim iPasszOuPasszPrecedent As Integer
-        Dim sPassz As String
+        Dim iPositionFinLigne As Integer
+        Dim sLigne As String
         Dim iNligneRecherche As Integer = 0
         Dim iPositionPremierEspace As Integer
         Dim iPositionSecondEspace As Integer
@@ -659,23 +659,23 @@ Partial Public Class frmFastISO
                     End If
 
                 Else
-                    sPassz = Mid(sTexteDejaISO, iPositionEntreeISO + 1) 'N du dernier bloc, s'il n'y a pas de N, on recommence...
+                    sLigne = Mid(sTexteDejaISO, iPositionEntreeISO + 1) 'N du dernier bloc, s'il n'y a pas de N, on recommence...
                     ' Walk back line by line to the nearest line starting with N. Its number is
                     ' read up to its first space, else its line feed, else the end. "N40 G0 X0"
                     ' gives 40, so the block starts at 50.
-                    Do While Not (Strings.Left(sPassz, 1) = "N" Or iPositionEntreeISO = 0)
-                        iPasszOuPasszPrecedent = iPositionEntreeISO
-                        iPositionEntreeISO = InStrRev(sTexteDejaISO, sLF, iPasszOuPasszPrecedent - 1)
+                    Do While Not (Strings.Left(sLigne, 1) = "N" Or iPositionEntreeISO = 0)
+                        iPositionFinLigne = iPositionEntreeISO
+                        iPositionEntreeISO = InStrRev(sTexteDejaISO, sLF, iPositionFinLigne - 1)
                         'On cherche la position entre le N du dernier bloc et la fin du passz précédent
-                        sPassz = Mid(sTexteDejaISO, iPositionEntreeISO + 1, iPasszOuPasszPrecedent - (iPositionEntreeISO + 1))
+                        sLigne = Mid(sTexteDejaISO, iPositionEntreeISO + 1, iPositionFinLigne - (iPositionEntreeISO + 1))
                     Loop 'On continue à chercher tant qu'il n'y a pas de N ou que l'on n'est pas revenu au départ
-                    If Strings.Left(sPassz, 1) = "N" Then
-                        If InStr(sPassz, " ") > 2 Then
-                            iNMax = Val(Mid(sPassz, 2, InStr(sPassz, " ") - 2))
-                        ElseIf InStr(sPassz, sLF) > 2 Then
-                            iNMax = Val(Mid(sPassz, 2, InStr(sPassz, sLF) - 2))
-                        ElseIf Len(sPassz) > 1 Then
-                            iNMax = Val(Mid(sPassz, 2))
+                    If Strings.Left(sLigne, 1) = "N" Then
+                        If InStr(sLigne, " ") > 2 Then
+                            iNMax = Val(Mid(sLigne, 2, InStr(sLigne, " ") - 2))
+                        ElseIf InStr(sLigne, sLF) > 2 Then
+                            iNMax = Val(Mid(sLigne, 2, InStr(sLigne, sLF) - 2))
+                        ElseIf Len(sLigne) > 1 Then
+                            iNMax = Val(Mid(sLigne, 2))
                         Else
                             iNMax = 0
                         End If
@@ -714,31 +714,31 @@ Partial Public Class frmFastISO
                 ' is G0 or G1, and that word equals the last G word already in the program, the
                 ' word is blanked out. Previous "G1 X10" and new "N60 G1 Y20" gives "N60", spaces,
                 ' then "Y20".
-                Dim sFprecedent As String = ""
-                Dim sF As String = ""
+                Dim sMotGPrecedent As String = ""
+                Dim sMotG As String = ""
 
                 If Len(sTexteDejaISO) <> 0 Then
 
                     iNligneActuel = Len(sTexteDejaISO)
-                    Dim iPrecedentNoonFOrPRemOuDrn As Integer = 0
+                    Dim iFinRecherche As Integer = 0
 
                     ' Dans cette boucle on cherche le dernier G ou M du texte déjà présent
 
                     Do
                         ' The scan starts one character before the end. It stops at position 0 or
-                        ' at the last G or M. An M leaves sFprecedent empty, so nothing is
+                        ' at the last G or M. An M leaves sMotGPrecedent empty, so nothing is
                         ' blanked.
                         iNligneActuel = iNligneActuel - 1
                         If iNligneActuel = 0 Then
 
-                            iPrecedentNoonFOrPRemOuDrn = 1
+                            iFinRecherche = 1
 
                         ElseIf Mid(sTexteDejaISO, iNligneActuel, 1) = "G" Or Mid(sTexteDejaISO, iNligneActuel, 1) = "M" Then
 
-                            iPrecedentNoonFOrPRemOuDrn = 1
+                            iFinRecherche = 1
 
                         End If
-                    Loop Until iPrecedentNoonFOrPRemOuDrn = 1
+                    Loop Until iFinRecherche = 1
 
                     If iNligneActuel <> 0 Then
 
@@ -748,11 +748,11 @@ Partial Public Class frmFastISO
 
                             If iPositionPremierEspace <> 0 Then
 
-                                sFprecedent = Mid(sTexteDejaISO, iNligneActuel, iPositionPremierEspace - iNligneActuel)
+                                sMotGPrecedent = Mid(sTexteDejaISO, iNligneActuel, iPositionPremierEspace - iNligneActuel)
 
                             Else
 
-                                sFprecedent = ""
+                                sMotGPrecedent = ""
 
                             End If
                         End If
@@ -766,23 +766,23 @@ Partial Public Class frmFastISO
                     iPositionPremierEspace = InStr(sTexteISOaInserer, " ")
 
                     If iPositionPremierEspace = 0 Or iPositionPremierEspace >= Len(sTexteISOaInserer) Then
-                        sF = ""
+                        sMotG = ""
                     Else
                         iPositionSecondEspace = InStr(iPositionPremierEspace + 1, sTexteISOaInserer, " ")
 
                         If iPositionSecondEspace = 0 Or iPositionSecondEspace >= Len(sTexteISOaInserer) Then
-                            sF = Mid(sTexteISOaInserer, iPositionPremierEspace + 1)
+                            sMotG = Mid(sTexteISOaInserer, iPositionPremierEspace + 1)
                         Else
-                            sF = Mid(sTexteISOaInserer, iPositionPremierEspace + 1, iPositionSecondEspace - iPositionPremierEspace - 1)
+                            sMotG = Mid(sTexteISOaInserer, iPositionPremierEspace + 1, iPositionSecondEspace - iPositionPremierEspace - 1)
                         End If
                     End If
                 End If
 
-                If (sF <> "" And sFprecedent <> "") Then
-                    If sF = sFprecedent Then
-                        If (sF = "G0" Or sF = "G1") Then
+                If (sMotG <> "" And sMotGPrecedent <> "") Then
+                    If sMotG = sMotGPrecedent Then
+                        If (sMotG = "G0" Or sMotG = "G1") Then
 
-                            sTexteISOaInserer = Strings.Left(sTexteISOaInserer, iPositionPremierEspace) + "  " + Mid(sTexteISOaInserer, iPositionPremierEspace + 1 + Len(sF))
+                            sTexteISOaInserer = Strings.Left(sTexteISOaInserer, iPositionPremierEspace) + "  " + Mid(sTexteISOaInserer, iPositionPremierEspace + 1 + Len(sMotG))
                         End If
                     End If
                 End If
