@@ -282,7 +282,7 @@ Public Class frmGravISO
         ' -------------------------------------------------------------------------
 
         ' Déclaration de variables
-        Dim sLigne As String, iPositionChar As Integer, bLigneValide As Integer
+        Dim sLigne As String, iPositionChar As Integer, iLigneErronee As Integer
         ' Parsing of a glyph line stops once iPositionChar passes iLongueurLigne.
         Dim iLongueurLigne As Integer, sValeur As String, sTerme As String
         Dim sXValeur As String = "", sYValeur As String = "", sValeurR As String = ""
@@ -291,7 +291,7 @@ Public Class frmGravISO
         ' Indexed by Asc of the first character of a glyph line, so slots 0 to 256 hold one line
         ' per character code. A later line for the same character replaces the earlier one. A
         ' character that has no line leaves its slot Nothing.
-        Dim sTableauDester(256) As String
+        Dim sTableauCaracteres(256) As String
         Dim iIndexChar As Integer
 
         ' --------------------------------------------------------------------------
@@ -301,7 +301,7 @@ Public Class frmGravISO
         ' sLigne            : Contient la ligne de programme en cours de calcul
         ' iPositionChar     : Contient la position du caractère en cours dans la ligne de description
         ' iLongueurLigne    : Contient la longueur de la ligne
-        ' bLigneValide      : Si la ligne est valide ou pas (0 ou 1)
+        ' iLigneErronee     : Si la ligne est erronée (1) ou pas (0)
         ' sValeur           : Contient la valeur en cours de saisie, pour les calculs
         ' sTerme            : Contient le caractère terme qui peut être de plusieurs types
         ' sTerme2           : Contient le caractère de terme 2 dans le cadre du R; pour H ou T
@@ -310,7 +310,7 @@ Public Class frmGravISO
         ' sValeurR         ; Contient la valeur du rayon mise à l'échelle
         ' iFlagPenUp       : Indique si la goupille est remontée (1) ou plongée (0)
         ' sMessageErreur   : Contient les messages d'erreur de syntaxe de la police
-        ' sTableauDester() : Destinée à contenir le code programme de la police à charger
+        ' sTableauCaracteres() : Destinée à contenir le code programme de la police à charger
         '                     la variable dimensionnée manuellement devra rester supérieure
         '                     au nombre de caractères différents possibles...
         ' iIndexChar        : Index de position pour la capture dans le tableau
@@ -363,7 +363,7 @@ Public Class frmGravISO
                     ' --------------------------------------------------------------------------
 
                     ' Compteur de numérotation des lignes de programme
-                    Dim lngCompteurLigneProg As Integer
+                    Dim iCompteurLigneProg As Integer
 
                     ' --------------------------------------------------------------------
                     ' Chargement dans un tableau des lignes de programme de gravure
@@ -403,7 +403,7 @@ Public Class frmGravISO
                                 ' de chargement dans le tableau
                                 iIndexChar = Asc(Microsoft.VisualBasic.Left(sBuffer, 1))
                                 ' Chargement d ela valeur du caractère à la bonne position
-                                sTableauDester(iIndexChar) = sBuffer
+                                sTableauCaracteres(iIndexChar) = sBuffer
                             Else
                                 ' Le fichier est vide, alerte !
                                 MessageBox.Show("Le fichier " & sNomFichierPolice & " contient une ligne vide. Supprimez la.", "GravIso : Erreur sur le fichier.", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -471,10 +471,10 @@ Public Class frmGravISO
                     ' -----------------------------------------------------
 
                     ' Indicateur de numérotation des lignes de gravure
-                    lngCompteurLigneProg = 10
+                    iCompteurLigneProg = 10
 
                     ' Pour signaler des erreurs dans la syntaxe de la police
-                    bLigneValide = 0
+                    iLigneErronee = 0
 
                     ' Pour recueillir les messages d'erreur
                     sMessageErreur = ""
@@ -520,7 +520,7 @@ Public Class frmGravISO
                         If cbNumeroterLignes.Checked Then
                             ' Line numbers start at 10 and go up by 10. Str puts a leading space
                             ' before positive numbers, hence the LTrim.
-                            sLigne = "N" & LTrim(Str(lngCompteurLigneProg)) & " "
+                            sLigne = "N" & LTrim(Str(iCompteurLigneProg)) & " "
                         Else
                             ' Sinon, tout cela passe à la trappe
                             sLigne = ""
@@ -551,12 +551,12 @@ Public Class frmGravISO
 
 
                         ' On modifie par conséquent le compteur de ligne
-                        lngCompteurLigneProg = lngCompteurLigneProg + 10
+                        iCompteurLigneProg = iCompteurLigneProg + 10
 
                         ' On réactualise donc l'indicateur de présence
                         ' de  ligne de gravure spécifié
                         If cbNumeroterLignes.Checked Then
-                            sLigne = "N" & LTrim(Str(lngCompteurLigneProg)) & " "
+                            sLigne = "N" & LTrim(Str(iCompteurLigneProg)) & " "
                         Else
                             ' Sinon, tout cela passe à la trappe
                             sLigne = ""
@@ -586,12 +586,12 @@ Public Class frmGravISO
 
 
                         ' On modifie par conséquent le compteur de ligne
-                        lngCompteurLigneProg = lngCompteurLigneProg + 10
+                        iCompteurLigneProg = iCompteurLigneProg + 10
 
                         ' On réactualise donc l'indicateur de présence
                         ' de  ligne de gravure spécifié
                         If cbNumeroterLignes.Checked Then
-                            sLigne = "N" & LTrim(Str(lngCompteurLigneProg)) & " "
+                            sLigne = "N" & LTrim(Str(iCompteurLigneProg)) & " "
                         Else
                             ' Sinon, tout cela passe à la trappe
                             sLigne = ""
@@ -608,7 +608,7 @@ Public Class frmGravISO
 
 
                         ' On modifie par conséquent le compteur de ligne
-                        lngCompteurLigneProg = lngCompteurLigneProg + 10
+                        iCompteurLigneProg = iCompteurLigneProg + 10
                     End If
 
 
@@ -628,7 +628,7 @@ Public Class frmGravISO
                             ' One origin shift for the whole text, placed at the text origin.
                             ' Glyph points are then written relative to it, with X gaining only
                             ' the letter's pitch offset.
-                            sLigne = "N" & LTrim(Str(lngCompteurLigneProg)) & " "
+                            sLigne = "N" & LTrim(Str(iCompteurLigneProg)) & " "
                         Else
                             ' Sinon, tout cela passe à la trappe
                             sLigne = ""
@@ -648,7 +648,7 @@ Public Class frmGravISO
                         tbProgrammeGravure.Text &= sLigne & sCRLF
 
                         ' On modifie par conséquent le compteur de ligne
-                        lngCompteurLigneProg = lngCompteurLigneProg + 10
+                        iCompteurLigneProg = iCompteurLigneProg + 10
 
                     End If
 
@@ -680,7 +680,7 @@ Public Class frmGravISO
                         ' utilisant le tableau calculé antérieurement
                         ' On commence par déterminer la position par défaut du caractère
                         ' dans le tableau, on le fait en calculant son ASC
-                        sLigneGravure = sTableauDester(Asc(sCaractereACalculer))
+                        sLigneGravure = sTableauCaracteres(Asc(sCaractereACalculer))
 
                         ' On ajoute le caractère entre parenthèses
 
@@ -704,7 +704,7 @@ Public Class frmGravISO
                                 ' spaces included, placed at the letter's lower-left corner. The
                                 ' glyph points that follow stay in font coordinates times the
                                 ' scale.
-                                sLigne = "N" & LTrim(Str(lngCompteurLigneProg)) & " "
+                                sLigne = "N" & LTrim(Str(iCompteurLigneProg)) & " "
                             Else
                                 ' Sinon, tout cela passe à la trappe
                                 sLigne = ""
@@ -748,7 +748,7 @@ Public Class frmGravISO
                             tbProgrammeGravure.Text &= sLigne & sCRLF
 
                             ' On modifie par conséquent le compteur de ligne
-                            lngCompteurLigneProg = lngCompteurLigneProg + 10
+                            iCompteurLigneProg = iCompteurLigneProg + 10
 
                         End If
 
@@ -758,7 +758,7 @@ Public Class frmGravISO
                         If cbNumeroterLignes.Checked Then
                             ' This prefix goes to the first move of the glyph, or to the (ESPACE)
                             ' line for a space.
-                            sLigne = "N" & LTrim(Str(lngCompteurLigneProg)) & " "
+                            sLigne = "N" & LTrim(Str(iCompteurLigneProg)) & " "
                         Else
                             ' Sinon, tout cela passe à la trappe
                             sLigne = ""
@@ -780,7 +780,7 @@ Public Class frmGravISO
                                 sMessageErreur &= ("Erreur [1] Ligne < " & sCaractereACalculer & " >  : Caractère inconnu ou ligne vide.") & sCRLF
                                 ' Setting the flag stops the character loop after this character
                                 ' and opens the error form at the end.
-                                bLigneValide = 1
+                                iLigneErronee = 1
                             Else
                                 ' Il s'agit d'un espace, déclaré dans la police :
                                 ' on ne provoque donc pas d'erreur de syntaxe dans ce cas
@@ -793,7 +793,7 @@ Public Class frmGravISO
                                     ' moves one pitch right, because X offsets depend on the
                                     ' position in the text, not on what was drawn.
                                     tbProgrammeGravure.Text &= sLigne & sCRLF
-                                    lngCompteurLigneProg = lngCompteurLigneProg + 10
+                                    iCompteurLigneProg = iCompteurLigneProg + 10
 
                                 Else
                                     ' Manifestement, la ligne de description est trop courte
@@ -802,7 +802,7 @@ Public Class frmGravISO
                                     sMessageErreur &= "Il faut au minimum : " & sCRLF
                                     sMessageErreur &= "Le caractère concerné, un espace et deux couples de points." & sCRLF
                                     sMessageErreur &= "Exemple :        I X1Y0-X1Y6" & sCRLF
-                                    bLigneValide = 1
+                                    iLigneErronee = 1
                                 End If
                             End If
                         Else
@@ -824,14 +824,14 @@ Public Class frmGravISO
 
                                 sMessageErreur &= ("Erreur [3] Ligne < " & Microsoft.VisualBasic.Left(sLigneGravure, 1) & " >  : Espace manquant.") & sCRLF
                                 sMessageErreur &= "Le deuxième caractère de la ligne doit être un espace." & sCRLF
-                                bLigneValide = 1
+                                iLigneErronee = 1
                             End If
                         End If
 
                         ' Only lines that passed the checks and don't start with a space are
                         ' parsed. Parsing starts at position 3, right after the character and its
                         ' mandatory space.
-                        If bLigneValide = 0 And Microsoft.VisualBasic.Left(sLigneGravure, 1) <> " " Then
+                        If iLigneErronee = 0 And Microsoft.VisualBasic.Left(sLigneGravure, 1) <> " " Then
 
                             ' Maintenant, on initialise le calcul de la ligne obtenue
                             ' pour le caractère
@@ -882,10 +882,10 @@ Public Class frmGravISO
                                                 sMessageErreur &= ("Erreur [4] Ligne < " & Microsoft.VisualBasic.Left(sLigneGravure, 1) & " > ")
                                                 sMessageErreur &= ("caractère <" & LTrim(Str(iPositionChar - 1)) & "> : ")
                                                 sMessageErreur &= ("Fin de ligne non valide.") & sCRLF
-                                                bLigneValide = 1
+                                                iLigneErronee = 1
                                             End If
 
-                                        Loop While (Mid(sLigneGravure, iPositionChar, 1) >= "0" And Mid(sLigneGravure, iPositionChar, 1) <= "9" Or Mid(sLigneGravure, iPositionChar, 1) = ".") And bLigneValide = 0
+                                        Loop While (Mid(sLigneGravure, iPositionChar, 1) >= "0" And Mid(sLigneGravure, iPositionChar, 1) <= "9" Or Mid(sLigneGravure, iPositionChar, 1) = ".") And iLigneErronee = 0
 
                                         ' Le calcul de la valeur ayant été complété, on
                                         ' convertit la coordonnée en mm à l'aide de l'échelle
@@ -930,7 +930,7 @@ Public Class frmGravISO
                                             sMessageErreur &= ("Erreur [5] Ligne < " & Microsoft.VisualBasic.Left(sLigneGravure, 1) & " > ")
                                             sMessageErreur &= ("caractère <" & LTrim(Str(iPositionChar - 1)) & "> : ")
                                             sMessageErreur &= ("Fin de ligne non valide.") & sCRLF
-                                            bLigneValide = 1
+                                            iLigneErronee = 1
                                         End If
 
                                         '  On teste si le caractère est un Y majuscule pour le traitement de la coordonnée
@@ -958,10 +958,10 @@ Public Class frmGravISO
                                                         sMessageErreur &= ("Erreur [6] Ligne < " & Microsoft.VisualBasic.Left(sLigneGravure, 1) & " > ")
                                                         sMessageErreur &= ("caractère <" & LTrim(Str(iPositionChar - 1)) & "> : ")
                                                         sMessageErreur &= ("Fin de ligne non valide.") & sCRLF
-                                                        bLigneValide = 1
+                                                        iLigneErronee = 1
                                                     End If
 
-                                                Loop While (Mid(sLigneGravure, iPositionChar, 1) >= "0" And Mid(sLigneGravure, iPositionChar, 1) <= "9" Or Mid(sLigneGravure, iPositionChar, 1) = ".") And bLigneValide = 0
+                                                Loop While (Mid(sLigneGravure, iPositionChar, 1) >= "0" And Mid(sLigneGravure, iPositionChar, 1) <= "9" Or Mid(sLigneGravure, iPositionChar, 1) = ".") And iLigneErronee = 0
 
                                                 ' Conversion de la coordonnée verticale en mm
                                                 sngCoordAvantCorrectionY = Val(sValeur) * sngEchelle
@@ -1007,7 +1007,7 @@ Public Class frmGravISO
                                                     sMessageErreur &= ("Erreur [7] Ligne < " & Microsoft.VisualBasic.Left(sLigneGravure, 1) & " > ")
                                                     sMessageErreur &= ("caractère <" & LTrim(Str(iPositionChar - 1)) & "> : ")
                                                     sMessageErreur &= ("Fin de ligne non valide.") & sCRLF
-                                                    bLigneValide = 1
+                                                    iLigneErronee = 1
                                                 End If
 
                                                 ' An arc point reads R, the radius, then H or T,
@@ -1040,10 +1040,10 @@ Public Class frmGravISO
                                                                 sMessageErreur &= ("Erreur [8] Ligne < " & Microsoft.VisualBasic.Left(sLigneGravure, 1) & " > ")
                                                                 sMessageErreur &= ("caractère <" & LTrim(Str(iPositionChar - 1)) & "> : ")
                                                                 sMessageErreur &= ("Fin de ligne non valide.") & sCRLF
-                                                                bLigneValide = 1
+                                                                iLigneErronee = 1
                                                             End If
 
-                                                        Loop While (Mid(sLigneGravure, iPositionChar, 1) >= "0" And Mid(sLigneGravure, iPositionChar, 1) <= "9" Or Mid(sLigneGravure, iPositionChar, 1) = ".") And bLigneValide = 0
+                                                        Loop While (Mid(sLigneGravure, iPositionChar, 1) >= "0" And Mid(sLigneGravure, iPositionChar, 1) <= "9" Or Mid(sLigneGravure, iPositionChar, 1) = ".") And iLigneErronee = 0
 
                                                         ' Au programme, on capte la valeur du rayon et
                                                         ' on la corrige en fonction de l'échelle. 
@@ -1061,7 +1061,7 @@ Public Class frmGravISO
                                                             sMessageErreur &= ("Erreur [9] Ligne < " & Microsoft.VisualBasic.Left(sLigneGravure, 1) & " > ")
                                                             sMessageErreur &= ("caractère <" & LTrim(Str(iPositionChar - 1)) & "> : ")
                                                             sMessageErreur &= ("Fin de ligne non valide.") & sCRLF
-                                                            bLigneValide = 1
+                                                            iLigneErronee = 1
                                                         End If
 
                                                         ' On commence par un déclarateur dans le sens 
@@ -1098,7 +1098,7 @@ Public Class frmGravISO
                                                                 sMessageErreur &= ("""R"" ")
                                                                 sMessageErreur &= ("""-"" ")
                                                                 sMessageErreur &= ("espace ou ""#"" attendu.") & sCRLF
-                                                                bLigneValide = 1
+                                                                iLigneErronee = 1
 
                                                             End If
 
@@ -1129,7 +1129,7 @@ Public Class frmGravISO
                                                                 sMessageErreur &= ("""R"" ")
                                                                 sMessageErreur &= ("""-"" ")
                                                                 sMessageErreur &= ("espace ou ""#"" attendu.") & sCRLF
-                                                                bLigneValide = 1
+                                                                iLigneErronee = 1
                                                             End If
 
                                                         Else
@@ -1138,7 +1138,7 @@ Public Class frmGravISO
                                                             sMessageErreur &= ("Erreur [12] Ligne < " & Microsoft.VisualBasic.Left(sLigneGravure, 1) & " > ")
                                                             sMessageErreur &= ("caractère <" & LTrim(Str(iPositionChar - 1)) & "> : ")
                                                             sMessageErreur &= ("Argument de R non valide. H ou T non spécifié.") & sCRLF
-                                                            bLigneValide = 1
+                                                            iLigneErronee = 1
                                                         End If
 
                                                     Else
@@ -1146,7 +1146,7 @@ Public Class frmGravISO
                                                         sMessageErreur &= ("Erreur [13] Ligne < " & Microsoft.VisualBasic.Left(sLigneGravure, 1) & " > ")
                                                         sMessageErreur &= ("caractère <" & LTrim(Str(iPositionChar - 1)) & "> : ")
                                                         sMessageErreur &= ("Argument de R non valide.") & sCRLF
-                                                        bLigneValide = 1
+                                                        iLigneErronee = 1
                                                     End If
 
 
@@ -1171,7 +1171,7 @@ Public Class frmGravISO
                                                     sMessageErreur &= """R"" "
                                                     sMessageErreur &= """-"" "
                                                     sMessageErreur &= ("espace ou ""#"" attendu.") & sCRLF
-                                                    bLigneValide = 1
+                                                    iLigneErronee = 1
 
                                                 End If
 
@@ -1181,14 +1181,14 @@ Public Class frmGravISO
                                                 sMessageErreur &= ("Erreur [15] Ligne < " & Microsoft.VisualBasic.Left(sLigneGravure, 1) & " > ")
                                                 sMessageErreur &= ("caractère <" & LTrim(Str(iPositionChar - 1)) & "> : ")
                                                 sMessageErreur &= ("Argument de Y non valide.") & sCRLF
-                                                bLigneValide = 1
+                                                iLigneErronee = 1
                                             End If
 
                                         Else
                                             sMessageErreur &= ("Erreur [16] Ligne < " & Microsoft.VisualBasic.Left(sLigneGravure, 1) & " > ")
                                             sMessageErreur &= ("caractère <" & LTrim(Str(iPositionChar - 1)) & "> : ")
                                             sMessageErreur &= ("Y manquant.") & sCRLF
-                                            bLigneValide = 1
+                                            iLigneErronee = 1
                                         End If
 
 
@@ -1198,7 +1198,7 @@ Public Class frmGravISO
                                         sMessageErreur &= ("Erreur [17] Ligne < " & Microsoft.VisualBasic.Left(sLigneGravure, 1) & " > ")
                                         sMessageErreur &= ("caractère <" & LTrim(Str(iPositionChar - 1)) & "> : ")
                                         sMessageErreur &= ("Argument de X non valide.") & sCRLF
-                                        bLigneValide = 1
+                                        iLigneErronee = 1
                                     End If
 
 
@@ -1207,13 +1207,13 @@ Public Class frmGravISO
                                     sMessageErreur &= ("Erreur [18] Ligne < " & Microsoft.VisualBasic.Left(sLigneGravure, 1) & " > ")
                                     sMessageErreur &= ("caractère <" & LTrim(Str(iPositionChar - 1)) & "> : ")
                                     sMessageErreur &= ("X manquant.") & sCRLF
-                                    bLigneValide = 1
+                                    iLigneErronee = 1
                                 End If
 
 
                                 ' On changera de ligne dans le cadre du programme de gravure
                                 ' On modifie par conséquent le compteur de ligne
-                                lngCompteurLigneProg = lngCompteurLigneProg + 10
+                                iCompteurLigneProg = iCompteurLigneProg + 10
 
                                 ' On teste le séparateur qui suit le point que l'on vient de capter
                                 If Mid(sLigneGravure, (iPositionChar - 2), 1) = "-" Then
@@ -1230,7 +1230,7 @@ Public Class frmGravISO
                                         ' once more. A '-' means the next segment is cut, so a
                                         ' raised tool is plunged first.
                                         If cbNumeroterLignes.Checked Then
-                                            sLigne = "N" & LTrim(Str(lngCompteurLigneProg)) & " "
+                                            sLigne = "N" & LTrim(Str(iCompteurLigneProg)) & " "
                                         Else
                                             ' Sinon, tout cela passe à la trappe
                                             sLigne = ""
@@ -1246,7 +1246,7 @@ Public Class frmGravISO
                                         tbProgrammeGravure.Text &= sLigne & sCRLF
 
                                         ' Ligne de programme incrémentée
-                                        lngCompteurLigneProg = lngCompteurLigneProg + 10
+                                        iCompteurLigneProg = iCompteurLigneProg + 10
 
                                         ' La goupille est maintenant plongée
                                         iFlagPenUp = 0
@@ -1256,7 +1256,7 @@ Public Class frmGravISO
                                     ' On prépare la ligne suivante
                                     If cbNumeroterLignes.Checked Then
                                         ' The next point is then cut from this one.
-                                        sLigne = "N" & LTrim(Str(lngCompteurLigneProg)) & " "
+                                        sLigne = "N" & LTrim(Str(iCompteurLigneProg)) & " "
                                     Else
                                         ' Sinon, tout cela passe à la trappe
                                         sLigne = ""
@@ -1271,7 +1271,7 @@ Public Class frmGravISO
                                     ' becomes a travel move at the clearance plane, written as G1
                                     ' like the cutting moves.
                                     If cbNumeroterLignes.Checked Then
-                                        sLigne = "N" & LTrim(Str(lngCompteurLigneProg)) & " "
+                                        sLigne = "N" & LTrim(Str(iCompteurLigneProg)) & " "
                                     Else
                                         ' Sinon, tout cela passe à la trappe
                                         sLigne = ""
@@ -1284,11 +1284,11 @@ Public Class frmGravISO
                                     tbProgrammeGravure.Text &= sLigne & sCRLF
 
                                     ' On modifie par conséquent le compteur de ligne
-                                    lngCompteurLigneProg = lngCompteurLigneProg + 10
+                                    iCompteurLigneProg = iCompteurLigneProg + 10
 
                                     ' On prépare la ligne suivante
                                     If cbNumeroterLignes.Checked Then
-                                        sLigne = "N" & LTrim(Str(lngCompteurLigneProg)) & " "
+                                        sLigne = "N" & LTrim(Str(iCompteurLigneProg)) & " "
                                     Else
                                         ' Sinon, tout cela passe à la trappe
                                         sLigne = ""
@@ -1301,7 +1301,7 @@ Public Class frmGravISO
                                         ' This branch lifts the tool without setting iFlagPenUp.
                                         ' The flag is set back to 1 at the start of every
                                         ' character.
-                                        sLigne = "N" & LTrim(Str(lngCompteurLigneProg)) & " "
+                                        sLigne = "N" & LTrim(Str(iCompteurLigneProg)) & " "
                                     Else
                                         ' Sinon, tout cela passe à la trappe
                                         sLigne = ""
@@ -1314,16 +1314,16 @@ Public Class frmGravISO
                                     tbProgrammeGravure.Text &= sLigne & sCRLF
 
                                     ' On modifie par conséquent le compteur de ligne
-                                    lngCompteurLigneProg = lngCompteurLigneProg + 10
+                                    iCompteurLigneProg = iCompteurLigneProg + 10
                                 End If
 
-                            Loop While (bLigneValide = 0 And iPositionChar <= iLongueurLigne)
+                            Loop While (iLigneErronee = 0 And iPositionChar <= iLongueurLigne)
 
                             ' La ligne de description doit se terminer par un "#"
                             If (Mid(sLigneGravure, (iPositionChar - 2), 1) <> "#") Then
                                 ' Checked once the loop has left the line, where the last consumed
                                 ' separator sits two places back. This check adds to the message
-                                ' without setting bLigneValide. On its own it neither stops
+                                ' without setting iLigneErronee. On its own it neither stops
                                 ' generation nor opens the error form.
                                 sMessageErreur &= ("Erreur [19] Ligne < " & Microsoft.VisualBasic.Left(sLigneGravure, 1) & " > ")
                                 sMessageErreur &= ("caractère <" & LTrim(Str(iPositionChar - 1)) & "> : ")
@@ -1340,7 +1340,7 @@ Public Class frmGravISO
                         ' Condition : sortir de la boucle s'il n'y a plus de caractères
                         '            ou s'il y a une erreur de syntaxe
                         ' signalée dans la procédure
-                    Loop While (iPositionPointageChar <= Len(sTexte)) And bLigneValide = 0
+                    Loop While (iPositionPointageChar <= Len(sTexte)) And iLigneErronee = 0
 
                     ' ---------------------------------------------------------------------------
                     ' Fin de la procédure de calcul et de description de la gravure
@@ -1348,7 +1348,7 @@ Public Class frmGravISO
 
                     ' On finalise donc le programme uniquement si la conversion a été clean
                     ' c'est-à-dire sans erreur
-                    If bLigneValide = 0 Then
+                    If iLigneErronee = 0 Then
 
                         ' --------------------------------------------------------------
                         ' Nous avons passé les contrôles, la gravure est terminée
@@ -1367,7 +1367,7 @@ Public Class frmGravISO
                     ' et on y charge les erreurs disponibles pour correction de la police
                     ' ------------------------------------------------------------------------------
 
-                    If bLigneValide = 1 Then
+                    If iLigneErronee = 1 Then
 
                         ' Generation stopped on the glyph held in sLigneGravure. The form lists
                         ' every message collected and shows that line.
