@@ -83,7 +83,7 @@ Module ModuleFastISO
 
     ' Stylos, brosses et police
     Public PinceauNoirFin As New Pen(Color.Black, 1)
-    Public PinceauCourant2 As New Pen(Color.Orange, 1)
+    Public PinceauOutilAnime As New Pen(Color.Orange, 1)
     Public PinceauBleuFinPointille As New Pen(Color.Blue, 1)
     Public PinceauBleuGrasPointille As New Pen(Color.Blue, 2)
     Public BrosseNoire As New SolidBrush(Color.Black)

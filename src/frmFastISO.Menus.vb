@@ -26,8 +26,8 @@ Partial Public Class frmFastISO
     Dim sngPointCY As Single
     Dim sngRayon As Single
     Dim bSensGeoSegment As Boolean
-    Dim iCompteur1 As Integer
-    Dim iCompteur2 As Integer
+    Dim iElementDepart As Integer
+    Dim iElement As Integer
     Dim sPointDepart As String
     Dim sProgrammeIGES As String
     Dim bRemontee As Boolean
@@ -65,7 +65,7 @@ Partial Public Class frmFastISO
             ReDim sIGES(j)
             sProfilIGES = ""
             ' Elements are numbered from 1, so row 0 of sngProfil is never filled.
-            iCompteur2 = 0
+            iElement = 0
 
             For i = 1 To j
 
@@ -134,17 +134,17 @@ Partial Public Class frmFastISO
                         sngPointBY = CSng(Val(Mid$(sDATA, 1, n)))
                         sDATA = Mid$(sDATA, n + 1)
 
-                        iCompteur2 = iCompteur2 + 1
+                        iElement = iElement + 1
                         ' Column 0 holds the kind: 1 for a segment, 2 for an arc, and -1 once the
                         ' element is used. Columns 1 to 4 hold A and B, and columns 5 and 6 hold
                         ' an arc's centre.
-                        sngProfil(iCompteur2, 0) = 1 'Segment
-                        sngProfil(iCompteur2, 1) = sngPointAX
-                        sngProfil(iCompteur2, 2) = sngPointAY
-                        sngProfil(iCompteur2, 3) = sngPointBX
-                        sngProfil(iCompteur2, 4) = sngPointBY
+                        sngProfil(iElement, 0) = 1 'Segment
+                        sngProfil(iElement, 1) = sngPointAX
+                        sngProfil(iElement, 2) = sngPointAY
+                        sngProfil(iElement, 3) = sngPointBX
+                        sngProfil(iElement, 4) = sngPointBY
 
-                        sProfilIGES = sProfilIGES & "Elément n°" & iCompteur2 & " : Segment AB : A(" & sngPointAX & " ; " & sngPointAY & ") B(" & sngPointBX & " ;" & sngPointBY & ")" & sCRLF
+                        sProfilIGES = sProfilIGES & "Elément n°" & iElement & " : Segment AB : A(" & sngPointAX & " ; " & sngPointAY & ") B(" & sngPointBX & " ;" & sngPointBY & ")" & sCRLF
 
                     ElseIf iCodeElement = 100 Then 'Entités ARC DE CERCLE
 
@@ -178,16 +178,16 @@ Partial Public Class frmFastISO
                         sngPointBY = CSng(Val(Mid$(sDATA, 1, n)))
                         sDATA = Mid$(sDATA, n + 1)
 
-                        iCompteur2 = iCompteur2 + 1
-                        sngProfil(iCompteur2, 0) = 2 'Arc de cercle
-                        sngProfil(iCompteur2, 1) = sngPointAX
-                        sngProfil(iCompteur2, 2) = sngPointAY
-                        sngProfil(iCompteur2, 3) = sngPointBX
-                        sngProfil(iCompteur2, 4) = sngPointBY
-                        sngProfil(iCompteur2, 5) = sngPointCX
-                        sngProfil(iCompteur2, 6) = sngPointCY
+                        iElement = iElement + 1
+                        sngProfil(iElement, 0) = 2 'Arc de cercle
+                        sngProfil(iElement, 1) = sngPointAX
+                        sngProfil(iElement, 2) = sngPointAY
+                        sngProfil(iElement, 3) = sngPointBX
+                        sngProfil(iElement, 4) = sngPointBY
+                        sngProfil(iElement, 5) = sngPointCX
+                        sngProfil(iElement, 6) = sngPointCY
 
-                        sProfilIGES = sProfilIGES & "Elément n°" & iCompteur2 & " : Arc de cercle ACB : A(" & sngPointAX & " ; " & sngPointAY & ") B(" & sngPointBX & " ; " & sngPointBY & ") C(" & sngPointCX & " ; " & sngPointCY & ")" & sCRLF
+                        sProfilIGES = sProfilIGES & "Elément n°" & iElement & " : Arc de cercle ACB : A(" & sngPointAX & " ; " & sngPointAY & ") B(" & sngPointBX & " ; " & sngPointBY & ") C(" & sngPointCX & " ; " & sngPointCY & ")" & sCRLF
 
                     Else
 
@@ -196,7 +196,7 @@ Partial Public Class frmFastISO
                 End If
             Next i
 
-            iNombreElements = iCompteur2
+            iNombreElements = iElement
 
             Dim fFRIGES As New frmIGES
 
@@ -208,7 +208,7 @@ Partial Public Class frmFastISO
             ' after the dialog. Otherwise nothing is added to the program.
             If sNumElementDepartIGES <> "" And sPointDepartIGES <> "" Then
 
-                iCompteur1 = CInt(Val(sNumElementDepartIGES))
+                iElementDepart = CInt(Val(sNumElementDepartIGES))
                 sPointDepart = sPointDepartIGES
 
                 sProgrammeIGES = ""
@@ -216,25 +216,25 @@ Partial Public Class frmFastISO
                 ' Any value other than "A" starts the element from its B end and follows it
                 ' backwards.
                 If sPointDepart = "A" Then
-                    sngPointAX = sngProfil(iCompteur1, 1)
-                    sngPointAY = sngProfil(iCompteur1, 2)
-                    sngPointBX = sngProfil(iCompteur1, 3)
-                    sngPointBY = sngProfil(iCompteur1, 4)
+                    sngPointAX = sngProfil(iElementDepart, 1)
+                    sngPointAY = sngProfil(iElementDepart, 2)
+                    sngPointBX = sngProfil(iElementDepart, 3)
+                    sngPointBY = sngProfil(iElementDepart, 4)
                     bSensGeoSegment = True
                 Else
-                    sngPointAX = sngProfil(iCompteur1, 3)
-                    sngPointAY = sngProfil(iCompteur1, 4)
-                    sngPointBX = sngProfil(iCompteur1, 1)
-                    sngPointBY = sngProfil(iCompteur1, 2)
+                    sngPointAX = sngProfil(iElementDepart, 3)
+                    sngPointAY = sngProfil(iElementDepart, 4)
+                    sngPointBX = sngProfil(iElementDepart, 1)
+                    sngPointBY = sngProfil(iElementDepart, 2)
                     bSensGeoSegment = False
                 End If
 
                 ' The first block is a G1 to the start point, placed before the first element.
                 sProgrammeIGES = sProgrammeIGES & "G1 X" & Formatte(sngPointAX) & " Y" & Formatte(sngPointAY) & sCRLF
 
-                If sngProfil(iCompteur1, 0) = 1 Then
+                If sngProfil(iElementDepart, 0) = 1 Then
                     sProgrammeIGES = sProgrammeIGES & "G1 X" & Formatte(sngPointBX) & " Y" & Formatte(sngPointBY) & sCRLF
-                ElseIf sngProfil(iCompteur1, 0) = 2 Then
+                ElseIf sngProfil(iElementDepart, 0) = 2 Then
 
                     ' IGES arcs run counter-clockwise from their start A to their end B around C.
                     ' So the arc is G3 when it is followed A to B, and G2 when it is followed
@@ -251,21 +251,21 @@ Partial Public Class frmFastISO
                         
                         ' R is the distance from the end point to the centre. For example, B(10 ;
                         ' 0) with C(0 ; 0) gives R10.
-                        sngRayon = CSng(Math.Sqrt((sngPointBX - sngProfil(iCompteur1, 5)) ^ 2 + (sngPointBY - sngProfil(iCompteur1, 6)) ^ 2))
+                        sngRayon = CSng(Math.Sqrt((sngPointBX - sngProfil(iElementDepart, 5)) ^ 2 + (sngPointBY - sngProfil(iElementDepart, 6)) ^ 2))
                         sProgrammeIGES = sProgrammeIGES & " R" & Formatte(sngRayon) & sCRLF
                     Else
 
                         If blnIJabsolu Then
-                            sProgrammeIGES = sProgrammeIGES & " I" & Formatte(sngProfil(iCompteur1, 5)) & " J" & Formatte(sngProfil(iCompteur1, 6)) & sCRLF
+                            sProgrammeIGES = sProgrammeIGES & " I" & Formatte(sngProfil(iElementDepart, 5)) & " J" & Formatte(sngProfil(iElementDepart, 6)) & sCRLF
                         Else
-                            sProgrammeIGES = sProgrammeIGES & " I" & Formatte(sngProfil(iCompteur1, 5) - sngPointAX) & " J" & Formatte(sngProfil(iCompteur1, 6) - sngPointAY) & sCRLF
+                            sProgrammeIGES = sProgrammeIGES & " I" & Formatte(sngProfil(iElementDepart, 5) - sngPointAX) & " J" & Formatte(sngProfil(iElementDepart, 6) - sngPointAY) & sCRLF
                         End If
                     End If
                 End If
 
                 ' Marking the element as used stops the search from matching it again at its own
                 ' end point and sending the path back over it.
-                sngProfil(iCompteur1, 0) = -1 'Elément inexistant
+                sngProfil(iElementDepart, 0) = -1 'Elément inexistant
 
                 sngPointAX = sngPointBX
                 sngPointAY = sngPointBY
@@ -286,7 +286,7 @@ Partial Public Class frmFastISO
                             If sngProfil(i, 1) = sngPointBX And sngProfil(i, 2) = sngPointBY Then
 
                                 bRemontee = True
-                                iCompteur2 = i
+                                iElement = i
                                 sngPointBX = sngProfil(i, 3)
                                 sngPointBY = sngProfil(i, 4)
                                 bSensGeoSegment = True
@@ -294,7 +294,7 @@ Partial Public Class frmFastISO
                             ElseIf sngProfil(i, 3) = sngPointBX And sngProfil(i, 4) = sngPointBY Then
 
                                 bRemontee = True
-                                iCompteur2 = i
+                                iElement = i
                                 sngPointBX = sngProfil(i, 1)
                                 sngPointBY = sngProfil(i, 2)
                                 bSensGeoSegment = False
@@ -310,9 +310,9 @@ Partial Public Class frmFastISO
                         bBoucleFerme = True
                     Else
 
-                        If sngProfil(iCompteur2, 0) = 1 Then
+                        If sngProfil(iElement, 0) = 1 Then
                             sProgrammeIGES = sProgrammeIGES & "G1 X" & Formatte(sngPointBX) & " Y" & Formatte(sngPointBY) & sCRLF
-                        ElseIf sngProfil(iCompteur2, 0) = 2 Then
+                        ElseIf sngProfil(iElement, 0) = 2 Then
 
                             If bSensGeoSegment Then
                                 sProgrammeIGES = sProgrammeIGES & "G3"
@@ -323,19 +323,19 @@ Partial Public Class frmFastISO
                             sProgrammeIGES = sProgrammeIGES & " X" & Formatte(sngPointBX) & " Y" & Formatte(sngPointBY)
 
                             If blnProfilIgesR Then
-                                sngRayon = CSng(Math.Sqrt((sngPointBX - sngProfil(iCompteur2, 5)) ^ 2 + (sngPointBY - sngProfil(iCompteur2, 6)) ^ 2))
+                                sngRayon = CSng(Math.Sqrt((sngPointBX - sngProfil(iElement, 5)) ^ 2 + (sngPointBY - sngProfil(iElement, 6)) ^ 2))
                                 sProgrammeIGES = sProgrammeIGES & " R" & Formatte(sngRayon) & sCRLF
                             Else
                                 If blnIJabsolu Then
-                                    sProgrammeIGES = sProgrammeIGES & " I" & Formatte(sngProfil(iCompteur2, 5)) & " J" & Formatte(sngProfil(iCompteur2, 6)) & sCRLF
+                                    sProgrammeIGES = sProgrammeIGES & " I" & Formatte(sngProfil(iElement, 5)) & " J" & Formatte(sngProfil(iElement, 6)) & sCRLF
                                 Else
-                                    sProgrammeIGES = sProgrammeIGES & " I" & Formatte(sngProfil(iCompteur2, 5) - sngPointAX) & " J" & Formatte(sngProfil(iCompteur2, 6) - sngPointAY) & sCRLF
+                                    sProgrammeIGES = sProgrammeIGES & " I" & Formatte(sngProfil(iElement, 5) - sngPointAX) & " J" & Formatte(sngProfil(iElement, 6) - sngPointAY) & sCRLF
                                 End If
                             End If
 
                         End If
 
-                        sngProfil(iCompteur2, 0) = -1
+                        sngProfil(iElement, 0) = -1
 
                         sngPointAX = sngPointBX
                         sngPointAY = sngPointBY
@@ -413,7 +413,7 @@ Partial Public Class frmFastISO
     ''' Dispatches on the identity of the clicked item. Context-menu items (mc...) run the same
     ''' actions as their main-menu counterparts.
     ''' </summary>
-    Private Sub MenuFichier(ByVal sender As Object, ByVal e As System.EventArgs) Handles mcEditionCouper.Click, mcEditionCopier.Click, mcEditionColler.Click, mnuOutilsIGES.Click, mnuAideEnLigne.Click, mnuOutilsRenumeroterBlocs.Click, mnuSupprimerNumerosBlocs.Click, mnuOutilsNumeroterPoints.Click, mnuOutilsRenumeroterPoints.Click, mnuOutilsAlignerCommentaires.Click, mnuAjouterPointVirgule.Click, mnuSupprimerPointVirgule.Click, mnuConvertir_mm_micron.Click, mnuConvertir_micron_mm.Click, mnuAjouter_Point_Coordonnees_Mm.Click, mnuOutilsNettoyerCodeISO.Click, mnuFichierChangerMachine.Click, mnuFichierNouveau.Click, mnuFichierOuvrir.Click, mnuFichierEnregistrer.Click, mnuFichierEnregistrerSous.Click, mnuFichierImprimer.Click, mnuFichierQuitter.Click, mnuEditionCouper.Click, mnuEditionCopier.Click, mnuEditionColler.Click, mnuEditionChercher.Click, mnuOutilsCorrecteurs.Click, mnuDefinirLeBrut.Click, mnuOutilsVerifierProgramme.Click, mnuOutilsGravISO.Click, mnuOutilsTailleISO.Click, mnuOutilsOptions.Click, mnuAideInterne.Click, mnuAideAPropos.Click
+    Private Sub Menus_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mcEditionCouper.Click, mcEditionCopier.Click, mcEditionColler.Click, mnuOutilsIGES.Click, mnuAideEnLigne.Click, mnuOutilsRenumeroterBlocs.Click, mnuSupprimerNumerosBlocs.Click, mnuOutilsNumeroterPoints.Click, mnuOutilsRenumeroterPoints.Click, mnuOutilsAlignerCommentaires.Click, mnuAjouterPointVirgule.Click, mnuSupprimerPointVirgule.Click, mnuConvertir_mm_micron.Click, mnuConvertir_micron_mm.Click, mnuAjouter_Point_Coordonnees_Mm.Click, mnuOutilsNettoyerCodeISO.Click, mnuFichierChangerMachine.Click, mnuFichierNouveau.Click, mnuFichierOuvrir.Click, mnuFichierEnregistrer.Click, mnuFichierEnregistrerSous.Click, mnuFichierImprimer.Click, mnuFichierQuitter.Click, mnuEditionCouper.Click, mnuEditionCopier.Click, mnuEditionColler.Click, mnuEditionChercher.Click, mnuOutilsCorrecteurs.Click, mnuDefinirLeBrut.Click, mnuOutilsVerifierProgramme.Click, mnuOutilsGravISO.Click, mnuOutilsTailleISO.Click, mnuOutilsOptions.Click, mnuAideInterne.Click, mnuAideAPropos.Click
 
         If sender Is mnuFichierChangerMachine Then
             ChoisirMachine()

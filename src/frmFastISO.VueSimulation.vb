@@ -15,7 +15,7 @@ Partial Public Class frmFastISO
         Dim sngRadius As Single
         Dim sngTheta As Single
         Dim sngResolution As Single = 0.1
-        Dim iNbiPoint As Integer
+        Dim iNombrePoints As Integer
         Dim pinceauOutilAfficheTrajectoire As Pen
         Dim iVitesseTraceOutil As Integer
 
@@ -34,14 +34,14 @@ Partial Public Class frmFastISO
             sngDistance = Math.Sqrt((sngX2 - sngX1) ^ 2 + (sngY2 - sngY1) ^ 2)
             ' Assigning the Single to an Integer rounds it: a length of 10 at 0.1 gives 100
             ' points. Anything under 0.05 gives 0, the loop never runs, and the division by
-            ' iNbiPoint is never reached.
-            iNbiPoint = sngDistance / sngResolution
-            ' Starting at 1 skips the start point, and i = iNbiPoint lands exactly on the end
+            ' iNombrePoints is never reached.
+            iNombrePoints = sngDistance / sngResolution
+            ' Starting at 1 skips the start point, and i = iNombrePoints lands exactly on the end
             ' point.
-            For i = 1 To iNbiPoint
-                sngX = sngX1 + (sngX2 - sngX1) / iNbiPoint * i
-                sngY = sngY1 + (sngY2 - sngY1) / iNbiPoint * i
-                TracerCercle(g, PinceauCourant2, sngXO, sngYO, sngEchelle, sngX, sngY, sngRO)
+            For i = 1 To iNombrePoints
+                sngX = sngX1 + (sngX2 - sngX1) / iNombrePoints * i
+                sngY = sngY1 + (sngY2 - sngY1) / iNombrePoints * i
+                TracerCercle(g, PinceauOutilAnime, sngXO, sngYO, sngEchelle, sngX, sngY, sngRO)
 
                 ' Each point holds the calling thread for 4 ms, so 100 points take at least 0.4 s.
                 Threading.Thread.Sleep(iVitesseTraceOutil)
@@ -68,12 +68,12 @@ Partial Public Class frmFastISO
             sngRadius = Math.Sqrt((sngX1 - sngI) ^ 2 + (sngY1 - sngJ) ^ 2)
             ' Arc length is radius × sweep: radius 5 over π/2 gives 7.85, so 79 points.
             sngDistance = sngRadius * Math.Abs(sngTheta2 - sngTheta1)
-            iNbiPoint = sngDistance / sngResolution
-            For i = 1 To iNbiPoint
-                sngTheta = sngTheta1 + (sngTheta2 - sngTheta1) / iNbiPoint * i
+            iNombrePoints = sngDistance / sngResolution
+            For i = 1 To iNombrePoints
+                sngTheta = sngTheta1 + (sngTheta2 - sngTheta1) / iNombrePoints * i
                 sngX = sngI + sngRadius * Math.Cos(sngTheta)
                 sngY = sngJ + sngRadius * Math.Sin(sngTheta)
-                TracerCercle(g, PinceauCourant2, sngXO, sngYO, sngEchelle, sngX, sngY, sngRO)
+                TracerCercle(g, PinceauOutilAnime, sngXO, sngYO, sngEchelle, sngX, sngY, sngRO)
                 Threading.Thread.Sleep(iVitesseTraceOutil)
             Next i
         Else
@@ -142,7 +142,7 @@ Partial Public Class frmFastISO
         End If
     End Sub
 
-    Private Sub btnZoomDroite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPosZoomDroite.Click
+    Private Sub btnPosZoomDroite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPosZoomDroite.Click
         If blnTraceGraphique = True Then
             ' Each pan click shifts the view by 20 units.
             iPositionZoomHorizontal = iPositionZoomHorizontal - 20

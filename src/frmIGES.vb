@@ -15,7 +15,7 @@ Public Class frmIGES
     Public sngYO As Single = 0
     Public g As System.Drawing.Graphics
 
-    Private Sub FastIGES_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmIGES_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         ' sProfilIGES must be filled before the form is shown.
         rtbProfilIGES.Text = sProfilIGES
