@@ -238,8 +238,7 @@ Partial Public Class frmFastISO
             tsslTailleProgramme.Text = "Taille " & fi.Length & " octets"
 
 
-            ' LastWriteTime is already local time, so ToLocalTime leaves the value as it is.
-            tsslDateHeureDocument.Text = "Mis à jour " & fi.LastWriteTime.ToLocalTime
+            tsslDateHeureDocument.Text = "Mis à jour " & fi.LastWriteTime
         End If
 
 

@@ -18,10 +18,6 @@ Partial Public Class frmFastISO
         Copier = 8
         Coller = 9
     End Enum
-    ''' <summary>
-    ''' Members take the implicit values 0 to 4 in declaration order, so inserting or reordering one
-    ''' shifts the value of every member after it.
-    ''' </summary>
     Private Enum enumZones
         Etat
         Taille

@@ -25,32 +25,15 @@ Partial Public Class frmFastISO
 
     ' Liste de commandes
     Public iNiveauCommandes As Integer
-    ''' <summary>
-    ''' This string starts as Nothing until it is first assigned. The VB = operator treats Nothing
-    ''' as equal to an empty string, but calling a method on it before assignment fails.
-    ''' </summary>
     Public sCommandeSelectionneePrecedente As String
 
     ' Etat du document
     Dim m_EtatDocEC As enumEtatDoc                          ' Etat du document = incluant EC (Entrées/Sorties)
-    ''' <summary>
-    ''' Dim at class scope makes this field private to the form, unlike the Public drawing fields
-    ''' declared above it.
-    ''' </summary>
     Dim m_NomFichier As String                              ' Nom du fichier associé au document en cours d'édition
-    ''' <summary>
-    ''' A StreamReader keeps its file open until it is closed or disposed. While this field holds an
-    ''' open reader, the same file cannot be reopened for writing.
-    ''' </summary>
     Public m_srDoc As StreamReader                          ' Document de lecture, sert à lire chaque ligne
 
     Private components As System.ComponentModel.IContainer
 
-    ''' <summary>
-    ''' These controls are declared WithEvents, so a Handles clause in another part of this class
-    ''' refers to them by field name. Renaming a field here without renaming it in those clauses
-    ''' breaks compilation.
-    ''' </summary>
     Friend WithEvents mmMenuPrincipal As System.Windows.Forms.MenuStrip
     Friend WithEvents mnuFichier As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuFichierChangerMachine As System.Windows.Forms.ToolStripMenuItem
@@ -92,10 +75,6 @@ Partial Public Class frmFastISO
     Friend WithEvents tsbColler As System.Windows.Forms.ToolStripButton
     Friend WithEvents lblMachine As System.Windows.Forms.Label
     Friend WithEvents lblTitreListe As System.Windows.Forms.Label
-    ''' <summary>
-    ''' The four command list boxes are separate controls. Each one needs its own Handles clause or
-    ''' AddHandler for selection events.
-    ''' </summary>
     Friend WithEvents lbListeCommandes1 As System.Windows.Forms.ListBox
     Friend WithEvents btnRemonter As System.Windows.Forms.Button
     Friend WithEvents btnAnnuler As System.Windows.Forms.Button
