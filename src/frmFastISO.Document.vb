@@ -69,13 +69,13 @@ Partial Public Class frmFastISO
                     sRepertoireInstallation = CStr(VarsReg.GetValue("RepertoireInstallation"))
                     sRepertoireDocuments = VarsReg.GetValue("RepertoireDocuments") + "\FastISO"
                 Else
-                    MessageBox.Show("Erreur avec la base de registe !" + Chr(13) + "Clé de registre \FastISO\ non trouvée." + Chr(13) + "Montrer ce message au développeur pour qu'il puisse corriger le problème...", "Erreur base de registre", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    MessageBox.Show("Erreur avec la base de registe !" + sCR + "Clé de registre \FastISO\ non trouvée." + sCR + "Montrer ce message au développeur pour qu'il puisse corriger le problème...", "Erreur base de registre", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 End If
             Else
-                MessageBox.Show("Erreur avec la base de registe !" + Chr(13) + "Clé de registre \SOLLENEX\ non trouvée." + Chr(13) + "Montrer ce message au développeur pour qu'il puisse corriger le problème...", "Erreur base de registre", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                MessageBox.Show("Erreur avec la base de registe !" + sCR + "Clé de registre \SOLLENEX\ non trouvée." + sCR + "Montrer ce message au développeur pour qu'il puisse corriger le problème...", "Erreur base de registre", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
         Else
-            MessageBox.Show("Erreur avec la base de registe !" + Chr(13) + "Clé de registre \Software\ non trouvée." + Chr(13) + "Montrer ce message au développeur pour qu'il puisse corriger le problème...", "Erreur base de registre", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            MessageBox.Show("Erreur avec la base de registe !" + sCR + "Clé de registre \Software\ non trouvée." + sCR + "Montrer ce message au développeur pour qu'il puisse corriger le problème...", "Erreur base de registre", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End If
 #End Region
 
@@ -116,13 +116,13 @@ Partial Public Class frmFastISO
             sArgumentLigneCommande = Command()
 
             'Test si le nom contient des guillemets au début et à la fin... le cas ? on les supprime !
-            If Microsoft.VisualBasic.Left(sArgumentLigneCommande, 1) = Chr(34) Then
+            If Microsoft.VisualBasic.Left(sArgumentLigneCommande, 1) = ControlChars.Quote Then
                 ' Each end is checked on its own, so a quote at only one end is still removed.
                 ' Command() gives the whole argument string: a path with spaces needs no quotes,
                 ' and several arguments are taken as one file name.
                 sArgumentLigneCommande = Microsoft.VisualBasic.Right(sArgumentLigneCommande, Len(sArgumentLigneCommande) - 1)
             End If
-            If Microsoft.VisualBasic.Right(sArgumentLigneCommande, 1) = Chr(34) Then
+            If Microsoft.VisualBasic.Right(sArgumentLigneCommande, 1) = ControlChars.Quote Then
                 sArgumentLigneCommande = Microsoft.VisualBasic.Left(sArgumentLigneCommande, Len(sArgumentLigneCommande) - 1)
             End If
 
@@ -196,7 +196,7 @@ Partial Public Class frmFastISO
     End Sub
 
     Private Sub frmFastISO_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
-        MessageBox.Show("Appui sur une touche" + Chr(13), "Debugage FastISO Evènement", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        MessageBox.Show("Appui sur une touche" + sCR, "Debugage FastISO Evènement", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 
     End Sub
 
@@ -401,11 +401,11 @@ Partial Public Class frmFastISO
         Dim blnOptionsChangees As Boolean
         blnOptionsChangees = ChargeOptions()
         If blnOptionsChangees Then
-            MessageBox.Show("***********************************************************" + Chr(13) + _
-            "Chargement de la machine ***" + sNomMachine + " ***" + Chr(13) + _
-            "**********************************************************" + Chr(13) + _
-            "Des options ont été modifiées au chargement du fichier machine." + Chr(13) + _
-            "Vous pouvez les vérifier et les modifier en ouvrant la boîte" + Chr(13) + _
+            MessageBox.Show("***********************************************************" + sCR + _
+            "Chargement de la machine ***" + sNomMachine + " ***" + sCR + _
+            "**********************************************************" + sCR + _
+            "Des options ont été modifiées au chargement du fichier machine." + sCR + _
+            "Vous pouvez les vérifier et les modifier en ouvrant la boîte" + sCR + _
             "de dialogue : Menu 'Outils' 'Options'.", "FastISO : Options", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
 
@@ -438,7 +438,7 @@ Partial Public Class frmFastISO
                                  MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
         If resReponse = DialogResult.Yes Then 'votre réponse était YES
             If m_EtatDocEC = enumEtatDoc.NouveauModif Or m_EtatDocEC = enumEtatDoc.ExistantModif Then
-                resReponse = MessageBox.Show("Attention ! Le programme courant n'a pas été sauvegardé." + Chr(13) + Chr(13) + _
+                resReponse = MessageBox.Show("Attention ! Le programme courant n'a pas été sauvegardé." + sCR + sCR + _
                 "Etes-vous sûr de vouloir perdre les modifications pour passer à un nouveau programme ?", "Confirmation !", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2)
                 If resReponse = DialogResult.No Then Exit Sub
             End If
@@ -461,7 +461,7 @@ Partial Public Class frmFastISO
         'Check si des modifs sont en cours : dans ce cas il faut demander confirmation car sinon
         ' les modifs seront perdues s'il clique sur YES 
         If m_EtatDocEC = enumEtatDoc.NouveauModif Or m_EtatDocEC = enumEtatDoc.ExistantModif Then
-            resReponse = MessageBox.Show("Attention ! Le programme courant n'a pas été sauvegardé." + Chr(13) + Chr(13) + _
+            resReponse = MessageBox.Show("Attention ! Le programme courant n'a pas été sauvegardé." + sCR + sCR + _
                 "Etes-vous sûr de vouloir perdre les modifications pour passer à un autre programme ?", "Confirmation !", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2)
             If resReponse = DialogResult.No Then Exit Sub 'Cancel
         End If
@@ -561,7 +561,7 @@ Partial Public Class frmFastISO
         ' Printing reads m_NomFichier from disk, so an unsaved edit would not appear on paper.
         ' That is why a save is demanded first.
         If m_EtatDocEC = enumEtatDoc.NouveauModif Or m_EtatDocEC = enumEtatDoc.ExistantModif Then
-            MessageBox.Show("Attention ! Le programme courant n'a pas été sauvegardé." + Chr(13) + Chr(13) + _
+            MessageBox.Show("Attention ! Le programme courant n'a pas été sauvegardé." + sCR + sCR + _
             "Vous devez l'enregistrer avant d'imprimer.", "Imprimer", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
         Else
 
@@ -673,7 +673,7 @@ Partial Public Class frmFastISO
                 ' car il n'a pas de nom le bougre !!! alors qu'il y a un autre cas —> Existant Modif, ici c'est facile,
                 'car il me reste le nom de fichier associé donc je peux sauvegarder...
 
-                resReponse = MessageBox.Show("Attention ! Le programme courant n'a pas été sauvegardé." + Chr(13) + Chr(13) + _
+                resReponse = MessageBox.Show("Attention ! Le programme courant n'a pas été sauvegardé." + sCR + sCR + _
                 "Etes-vous sûr de vouloir perdre les modifications en quittant FastISO ?", "Quitter : confirmation !", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2)
 
                 ' Quitting with unsaved changes saves nothing; answering No is the only way to
